@@ -1,4 +1,4 @@
-Module Enlaces
+Public Module Enlaces
 
     Private Rutaisam As String = "6UAxmiA404ZsbmRN6EAC+/0d4N94GHZFTXwjqtK8BPs="
     Private Rutanyta As String = "nPqp8ANEN4i7O5WEnvchiKmvUSyWfIY1ijylfpur82hqkmimW4OruOMWduku+zWS"

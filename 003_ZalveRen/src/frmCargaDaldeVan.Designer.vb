@@ -313,6 +313,7 @@ Partial Class frmCargaDaldeVan
         Me.Controls.Add(Me.lblContratante)
         Me.Controls.Add(Me.lblAvisoRojo)
         Me.Controls.Add(Me.txtLicenseKey)
+        Me.Controls.Add(Me.ShapeContainer1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmCargaDaldeVan"
