@@ -1,4 +1,4 @@
-Imports UtilerCodEqTELRARA.Enlaces
+Imports ZalveRen.Enlaces
 Imports System.Runtime.InteropServices.Marshal, System.IO, Microsoft.VisualBasic.Conversion
 Imports System.IO.File
 <ComClass(TradMoneda.ClassId, TradMoneda.InterfaceId, TradMoneda.EventsId)>

@@ -23,11 +23,6 @@ End Class
 
 Public Class ShapeCollection
     Inherits List(Of Shape)
-
-    Public Sub AddRange(ByVal Figuras As Shape())
-        MyBase.AddRange(Figuras)
-    End Sub
-
 End Class
 
 Public MustInherit Class Shape
