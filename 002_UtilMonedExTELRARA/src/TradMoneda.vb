@@ -483,9 +483,9 @@ Public Class TradMoneda
             TxtUnidad = Unidad(cen, dec)
             Select Case Grupo
                 Case 1
-                    If uni + dec + cen = 1 Then
+                    If uni + dec = 0 And cen = 1 Then
                         Miles = "billon, "
-                    ElseIf uni + dec + cen > 1 Then
+                    ElseIf uni + dec + cen >= 1 Then
                         Miles = "billones, "
                     End If
                 Case 2
@@ -498,11 +498,12 @@ Public Class TradMoneda
                         Miles = "mil "
                     End If
                 Case 3
-                    ' Hundreds and tens zero with a units digit of 1 means exactly one million,
-                    ' which takes the singular.
-                    If uni + dec = 0 And cen = 1 Then
+                    ' Hundreds and tens zero with a units digit of 1 and no thousands of millions
+                    ' means exactly one million, which takes the singular; 1001000000 is "mil un
+                    ' millones".
+                    If uni + dec = 0 And cen = 1 And Val(Mid(Aux, 4, 3)) = 0 Then
                         Miles = "millon, "
-                    ElseIf uni > 0 Or dec > 0 Or cen > 1 Then
+                    ElseIf uni + dec + cen >= 1 Then
                         Miles = "millones, "
                     End If
                 Case 4
@@ -557,15 +558,15 @@ Public Class TradMoneda
             TxtUnidad = Unidad(cen, dec)
             Select Case Grupo
                 Case 1
-                    If uni + dec + cen = 1 Then
+                    If uni + dec = 0 And cen = 1 Then
                         Miles = "trillon, "
-                    ElseIf uni + dec + cen > 1 Then
+                    ElseIf uni + dec + cen >= 1 Then
                         Miles = "trillones, "
                     End If
                 ' This is the same walk as NumLet, but group 1 is named trillon and group 2
                 ' billon, where NumLet uses billon and mil millones.
                 Case 2
-                    If uni + dec + cen >= 1 And Val(Mid(Aux, 7, 3)) = 0 Then
+                    If uni + dec = 0 And cen = 1 Then
                         Miles = "billon, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "billones, "
@@ -629,13 +630,13 @@ Public Class TradMoneda
             unidad = UnidadIng(cen, dec)
             Select Case Grupo
                 Case 1
-                    If uni + dec + cen = 1 Then
+                    If uni + dec = 0 And cen = 1 Then
                         Miles = "trillion, "
-                    ElseIf uni + dec + cen > 1 Then
+                    ElseIf uni + dec + cen >= 1 Then
                         Miles = "trillions, "
                     End If
                 Case 2
-                    If uni + dec + cen >= 1 And Val(Mid(Aux, 7, 3)) = 0 Then
+                    If uni + dec = 0 And cen = 1 Then
                         Miles = "billion, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "billions, "
