@@ -95,6 +95,7 @@ Public Class TradMoneda
     ''' whether or not the licence has run out; they stop early only if something here throws.
     ''' </summary>
     Friend Sub ValidaUsuario()
+        LaFechActual = Date.Now
         objLicenciaDestino = DameLlaveFinal()
         objLicenciaRegistrada = DameLlaveActiv()
 
