@@ -1,5 +1,5 @@
 Imports System.IO
-Imports UtilerCodEqTELRARA.Conectores
+Imports ZalveRen.Enlaces
 Imports TELRARACodEquipo.ConectoresEquipoTELRARA
 ''' <summary>
 ''' Shared module state: the encrypted serials and IDentdelEquipo are kept here. ElIDgenerado1 to

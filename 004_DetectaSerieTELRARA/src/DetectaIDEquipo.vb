@@ -1,4 +1,4 @@
-Imports UtilerCodEqTELRARA.ConectoresTELRARA
+Imports ZalveRen.Enlaces
 Imports TELRARACodEquipo.SntzLicTELRARA
 Imports System.Runtime.InteropServices
 Imports System.IO
