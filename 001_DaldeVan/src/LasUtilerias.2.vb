@@ -1,6 +1,21 @@
 Partial Public Module LasUtilerias
 
     ''' <summary>
+    ''' State names and their two-letter codes in the CURP. CalculaCURP reads them from name to
+    ''' code and DatosExtraidCURP from code to name.
+    ''' </summary>
+    Private ReadOnly strArEstados(,) As String = {
+        {"AGUASCALIENTES", "AS"}, {"BAJA CALIFORNIA", "BC"}, {"BAJA CALIFORNIA SUR", "BS"},
+        {"CAMPECHE", "CC"}, {"COAHUILA", "CL"}, {"COLIMA", "CM"}, {"CHIAPAS", "CS"},
+        {"CHIHUAHUA", "CH"}, {"DISTRITO FEDERAL", "DF"}, {"CIUDAD DE MEXICO", "CX"},
+        {"DURANGO", "DG"}, {"GUANAJUATO", "GT"}, {"GUERRERO", "GR"}, {"HIDALGO", "HG"},
+        {"JALISCO", "JC"}, {"ESTADO DE MEXICO", "MC"}, {"MICHOACAN", "MN"}, {"MORELOS", "MS"},
+        {"NAYARIT", "NT"}, {"NUEVO LEON", "NL"}, {"OAXACA", "OC"}, {"PUEBLA", "PL"},
+        {"QUERETARO", "QT"}, {"QUINTANA ROO", "QR"}, {"SAN LUIS POTOSI", "SP"}, {"SINALOA", "SL"},
+        {"SONORA", "SR"}, {"TABASCO", "TC"}, {"TAMAULIPAS", "TS"}, {"TLAXCALA", "TL"},
+        {"VERACRUZ", "VZ"}, {"YUCATAN", "YN"}, {"ZACATECAS", "ZS"}, {"NACIDO EXTRANJERO", "NE"}}
+
+    ''' <summary>
     ''' Nombre, both surnames and HoM are ByRef, so the caller's variables are overwritten with the
     ''' accent-stripped, trimmed and normalised values.
     ''' </summary>
@@ -88,76 +103,12 @@ Partial Public Module LasUtilerias
                 End Select
                 Estado = QuitaAcento(Estado)
                 ' An unrecognised state name is appended in full, not as a two-letter code.
-                Select Case Estado
-                    Case "AGUASCALIENTES"
-                        Estado = "AS"
-                    Case "BAJA CALIFORNIA"
-                        Estado = "BC"
-                    Case "BAJA CALIFORNIA SUR"
-                        Estado = "BS"
-                    Case "CAMPECHE"
-                        Estado = "CC"
-                    Case "COAHUILA"
-                        Estado = "CL"
-                    Case "COLIMA"
-                        Estado = "CM"
-                    Case "CHIAPAS"
-                        Estado = "CS"
-                    Case "CHIHUAHUA"
-                        Estado = "CH"
-                    Case "DISTRITO FEDERAL"
-                        Estado = "DF"
-                    Case "CIUDAD DE MEXICO"
-                        Estado = "CX"
-                    Case "DURANGO"
-                        Estado = "DG"
-                    Case "GUANAJUATO"
-                        Estado = "GT"
-                    Case "GUERRERO"
-                        Estado = "GR"
-                    Case "HIDALGO"
-                        Estado = "HG"
-                    Case "JALISCO"
-                        Estado = "JC"
-                    Case "ESTADO DE MEXICO"
-                        Estado = "MC"
-                    Case "MICHOACAN"
-                        Estado = "MN"
-                    Case "MORELOS"
-                        Estado = "MS"
-                    Case "NAYARIT"
-                        Estado = "NT"
-                    Case "NUEVO LEON"
-                        Estado = "NL"
-                    Case "OAXACA"
-                        Estado = "OC"
-                    Case "PUEBLA"
-                        Estado = "PL"
-                    Case "QUERETARO"
-                        Estado = "QT"
-                    Case "QUINTANA ROO"
-                        Estado = "QR"
-                    Case "SAN LUIS POTOSI"
-                        Estado = "SP"
-                    Case "SINALOA"
-                        Estado = "SL"
-                    Case "SONORA"
-                        Estado = "SR"
-                    Case "TABASCO"
-                        Estado = "TC"
-                    Case "TAMAULIPAS"
-                        Estado = "TS"
-                    Case "TLAXCALA"
-                        Estado = "TL"
-                    Case "VERACRUZ"
-                        Estado = "VZ"
-                    Case "YUCATAN"
-                        Estado = "YN"
-                    Case "ZACATECAS"
-                        Estado = "ZS"
-                    Case "NACIDO EXTRANJERO"
-                        Estado = "NE"
-                End Select
+                For k = 0 To UBound(strArEstados)
+                    If Estado = strArEstados(k, 0) Then
+                        Estado = strArEstados(k, 1)
+                        Exit For
+                    End If
+                Next
                 ' Ñ is in the consonant list, so a found Ñ is still replaced with X.
                 StrConsonantes = "BCDFGHJKLMNÑPQRSTVWXYZ"
                 If AP = "" Then
@@ -388,6 +339,45 @@ Partial Public Module LasUtilerias
         Consonante3 = Left(Nombre, 2)
 
         ApellidoCortoRFC = Consonante1 & Consonante2 & Consonante3 & strFecha
+    End Function
+
+    ''' <summary>
+    ''' Reads back what CalculaCURP put into an 18-character CURP: 1 the birth date as dd/MM/yyyy, 2 the
+    ''' gender, 3 the state of birth, 4 the homonymy character. A code that is not in the tables comes
+    ''' back as it is; a shorter CURP, another Resultado or a date that does not exist give Nothing.
+    ''' </summary>
+    Friend Function DatosExtraidCURP(ByVal CURP As String, ByVal Resultado As Integer) As String
+        Dim k As Integer
+
+        CURP = UCase(Trim(CURP))
+        If Len(CURP) < 18 Then Return Nothing
+        Select Case Resultado
+            Case 1
+                ' CalculaCURP writes "0" in position 17 for a birth before 2000 and "A" from 2000 on.
+                Dim Siglo As Integer = If(IsNumeric(Mid(CURP, 17, 1)), 1900, 2000)
+                Try
+                    Return Format(New Date(Siglo + CInt(Mid(CURP, 5, 2)), CInt(Mid(CURP, 7, 2)),
+                                           CInt(Mid(CURP, 9, 2))), "dd/MM/yyyy")
+                Catch ex As Exception
+                    Return Nothing
+                End Try
+            Case 2
+                Select Case Mid(CURP, 11, 1)
+                    Case "H"
+                        Return "HOMBRE"
+                    Case "M"
+                        Return "MUJER"
+                End Select
+                Return Mid(CURP, 11, 1)
+            Case 3
+                For k = 0 To UBound(strArEstados)
+                    If Mid(CURP, 12, 2) = strArEstados(k, 1) Then Return strArEstados(k, 0)
+                Next
+                Return Mid(CURP, 12, 2)
+            Case 4
+                Return Mid(CURP, 17, 1)
+        End Select
+        Return Nothing
     End Function
 
 End Module

@@ -122,7 +122,7 @@ Partial Public Module LasUtilerias
     ''' only the return value is uppercased. Ñ is not replaced here; UCase turns ñ into Ñ, which the
     ''' initial builders map to X or &amp;.
     ''' </summary>
-    Private Function QuitaAcento(ByRef edVocal As String) As String
+    Friend Function QuitaAcento(ByRef edVocal As String) As String
         edVocal = Replace(edVocal, "á", "a")
         edVocal = Replace(edVocal, "é", "e")
         edVocal = Replace(edVocal, "í", "i")

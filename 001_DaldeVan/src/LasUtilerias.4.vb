@@ -339,7 +339,7 @@ Partial Public Module LasUtilerias
 
     End Function
 
-    Private Function DigitoVerificadorRFC(ByRef strRFC As String) As String
+    Friend Function DigitoVerificadorRFC(ByRef strRFC As String) As String
         Dim strPatron, strTexto As String
         Dim strCodigos As String
         Dim i, V As Integer
@@ -375,7 +375,7 @@ Partial Public Module LasUtilerias
 
     End Function
 
-    Private Function HomoclaveRFC(ByRef Nombre As String, ByRef ApellidoPaterno As String,
+    Friend Function HomoclaveRFC(ByRef Nombre As String, ByRef ApellidoPaterno As String,
                                   ByRef ApellidoMaterno As String) As String
         Dim strNombre As String
         Dim strLetraN As String

@@ -442,7 +442,7 @@ Public Class TradMoneda
     End Function
 
 
-    Private Function NumLet(ByVal Importe As Double) As String
+    Friend Function NumLet(ByVal Importe As Double) As String
         Dim Aux As String
         Aux = Format(Importe, "000000000000000")
         Dim Grupo As Integer
