@@ -50,6 +50,14 @@ Public Class DetectaSerieTests
     End Sub
 
     <Fact>
+    Public Sub ElComplementoMuestraLaSerieQueRegistroElPrograma()
+        ElIDgenerado1 = "GOMA800101AB1" : ElIDgenerado2 = "Inicial" : ElIDgenerado3 = "Adicional"
+        ElIDgenerado4 = "Extra" : ElIDgenerado5 = "Equipo"
+        CriptPass.EscribeSeries()
+        Assert.Equal("LICENCIA: Equipo, DEL RFC: GOMA800101AB1", DaldeVan.LasUtilerias.DameSerieDeEquipo(""))
+    End Sub
+
+    <Fact>
     Public Sub LaPreferenciaDeEncriptacionSeRegistraYBloqueaElBoton()
         Using Forma As New DetectaIDEquipo
             Assert.Equal("Elegir...", Forma.cmbCriptoPref.Text)
