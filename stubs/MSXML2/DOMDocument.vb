@@ -23,10 +23,13 @@ Public Class DOMDocument
             Return False
         End Try
         Prefijos = New XmlNamespaceManager(Documento.NameTable)
-        For Each Declaracion As XmlAttribute In Documento.SelectNodes("//@*[name()='xmlns' or starts-with(name(), 'xmlns:')]")
-            If Declaracion.Prefix = "xmlns" AndAlso Not Prefijos.HasNamespace(Declaracion.LocalName) Then
-                Prefijos.AddNamespace(Declaracion.LocalName, Declaracion.Value)
-            End If
+        ' XPath does not see xmlns declarations as attributes; the DOM does.
+        For Each Elemento As XmlElement In Documento.GetElementsByTagName("*")
+            For Each Declaracion As XmlAttribute In Elemento.Attributes
+                If Declaracion.Prefix = "xmlns" AndAlso Not Prefijos.HasNamespace(Declaracion.LocalName) Then
+                    Prefijos.AddNamespace(Declaracion.LocalName, Declaracion.Value)
+                End If
+            Next
         Next
         Return True
     End Function
