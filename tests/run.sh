@@ -5,4 +5,4 @@ cd "$(dirname "$0")/.."
 dotnet build DaldeVan.sln
 RUNNER="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export HOME="$(mktemp -d)" MONO_IOMAP=all
-xvfb-run -a mono "$RUNNER" tests/bin/Debug/net48/Tests.dll -noshadow
+xvfb-run -a mono "$RUNNER" tests/bin/Debug/net48/Tests.dll -noshadow -parallel none
