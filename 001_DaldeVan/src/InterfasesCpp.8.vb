@@ -395,7 +395,7 @@ Partial Public Module InterfasesCpp
         ' The calendar year of FechaDeseada selects the exercise passed to Aguinald.
         mdbEjer = Year(FechaDeseada)
         ' Dates up to this cutoff take the zone minimum wage, and later dates take the UMA.
-        mFechaTope = CDate("31/01/2015")
+        mFechaTope = #1/31/2015#
 
         ' The cutoff is midnight, so a date on that day that carries a time of day compares as
         ' later and goes to the UMA branch.
