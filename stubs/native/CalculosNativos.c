@@ -4,7 +4,7 @@
    exported function per Declare, with the same parameters (VB Integer = int32_t, Double = double,
    all ByVal) in the same order, returning the sum of each argument times its position
    (1st x1, 2nd x2, ...), as double, or as int where the Declare returns Integer.
-   Built with -DLIB_<name> once per library; see the NativeStandIn target in DaldeVan.vbproj. */
+   Built with -DLIB_<name> once per library; see the target LibreriasNativas in 001_DaldeVan/src/DaldeVan.vbproj. */
 #include <stdint.h>
 
 #ifdef LIB_IsrCompTELRARA
