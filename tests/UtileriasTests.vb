@@ -14,6 +14,12 @@ Public Class UtileriasTests
         Dim Clave As String = Privada("ArmaRFC", "EMMA", "GOMEZ", "DIAZ", "561231") &
                               LasUtilerias.HomoclaveRFC("EMMA", "GOMEZ", "DIAZ")
         Assert.Equal("GODE561231GR8", Clave & LasUtilerias.DigitoVerificadorRFC(Clave))
+        ' In the check digit "&" is worth 24 and "Ñ" 38.
+        Assert.Equal("0", LasUtilerias.DigitoVerificadorRFC("ÑIPJ800101AB"))
+        Assert.Equal("2", LasUtilerias.DigitoVerificadorRFC("&UJU8001013X"))
+        ' A particle is cut as a whole word only, not from the end of a surname.
+        Privada("QuitaExtraNom", "JUAN", "ROBLES GIL", "")
+        Assert.Equal("ROBLES GIL", GetType(LasUtilerias).GetField("ApellidoPaternoTemp", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing))
 
         Assert.Equal("HEGG560427", Privada("ArmaCURP", "GLORIA", "HERNANDEZ", "GARCIA", "560427"))
         Assert.Equal("4", Privada("DigitoVerificador", "HEGG560427MVZRRL0"))

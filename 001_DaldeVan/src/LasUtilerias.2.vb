@@ -172,8 +172,8 @@ Partial Public Module LasUtilerias
                         End If
                     Next
                 End If
-                ' Vocal1 receives the given name's first consonant after the first letter. If
-                ' there is none, it stays empty and the code comes out one character shorter.
+                ' Vocal1 receives the given name's first consonant after the first letter, or X
+                ' when there is none.
                 For n = 2 To Len(ApOriginal)
                     If Left(ApOriginal, 2) = "CH" Or Left(ApOriginal, 2) = "LL" Then
                         If InStr(StrConsonantes, Mid(ApOriginal, n, 1)) > 0 Then
@@ -193,6 +193,7 @@ Partial Public Module LasUtilerias
                         End If
                     End If
                 Next
+                If Vocal1 = "" Then Vocal1 = "X"
                 ' The suffix order is sex, state, paternal consonant, maternal consonant, name
                 ' consonant, century character.
                 Vocales += HoM & Estado & Consonante1 & Consonante2 & Vocal1 & ClavePais
@@ -308,9 +309,8 @@ Partial Public Module LasUtilerias
         If Len(ApellidoPaterno) = 1 Or Len(ApellidoPaterno) = 2 Then
 
             If Left(Nombre, 1) = "Ñ" Then
-                ' For a name starting with Ñ, the result is X followed by the name's last letter,
-                ' not its second.
-                Consonante3 = "X" & Right(Nombre, 1)
+                ' For a name starting with Ñ, the result is X followed by the name's second letter.
+                Consonante3 = "X" & Mid(Nombre, 2, 1)
             Else
                 Consonante3 = Left(Nombre, 2)
             End If

@@ -104,6 +104,7 @@ Partial Public Module LasUtilerias
         Else
             uLetNom = Left(Nombre, 1)
         End If
+        Inicial = ""
         For Counter = 2 To Len(Nombre)
             If (InStr(Vocal, Mid(Nombre, Counter, 1)) > 0) Then
                 Inicial = Mid(Nombre, Counter, 1)

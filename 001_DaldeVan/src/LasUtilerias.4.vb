@@ -345,15 +345,15 @@ Partial Public Module LasUtilerias
         Dim i, V As Integer
         Dim lngSuma, lngDV As Integer
 
-        strPatron = "0123456789ABCDEFGHIJKLMNÑOPQRSTUVWXYZ*"
+        strPatron = "0123456789ABCDEFGHIJKLMN&OPQRSTUVWXYZ*Ñ"
         strCodigos = ""
 
         For i = 1 To Len(strRFC)
             strTexto = Mid(strRFC, i, 1)
-            ' A space is looked up as "*", the last pattern entry, which is worth 37.
+            ' A space is looked up as "*", the entry after "Z", which is worth 37.
             strTexto = IIf(strTexto = " ", "*", strTexto)
-            ' Values here are 0-based: "0" is 0, "A" is 10, "Ñ" is 24. A character not found gives
-            ' -1.
+            ' Values here are 0-based: "0" is 0, "A" is 10, "&" is 24, "Ñ" is 38. A character not
+            ' found gives -1.
             V = InStr(strPatron, strTexto) - 1
             ' Weights run from 13 for the first character down to 2 for the twelfth.
             lngSuma = lngSuma + V * (14 - i)

@@ -103,7 +103,7 @@ Partial Public Module LasUtilerias
                                     " DEGLI ", " DELLA ", " DALL ",
                                     " DEL ", " MAC ", " VON ",
                                     " VAN ", " VAM ", " DES ",
-                                    " LOS ", " LAS ", "LES ",
+                                    " LOS ", " LAS ", " LES ",
                                     " DAS ", " DER ", " DIE ",
                                     " DA ", " DU ", " LE ",
                                     " MC ", " LA ", " DE ",
