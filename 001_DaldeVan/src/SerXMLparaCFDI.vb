@@ -24,6 +24,8 @@ Public Module SerXMLparaCFDI
         ' External DTDs and entities referenced by the receipt are not fetched, so loading reads
         ' only the named file.
         DocumentoXML.resolveExternals = False
+        ' The document loads asynchronously by default; load must finish before the queries run.
+        DocumentoXML.async = False
         ' The folder and file name are joined with nothing between them, so Carpeta must end with
         ' a path separator. For example, "C:\Recibos\" & "a.xml" loads "C:\Recibos\a.xml", but
         ' "C:\Recibos" would load "C:\Recibosa.xml". The Boolean that load returns is not checked.

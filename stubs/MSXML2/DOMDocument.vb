@@ -12,6 +12,10 @@ Public Class DOMDocument
     Private Prefijos As XmlNamespaceManager
 
     Public Property resolveExternals As Boolean = True
+    ''' <summary>
+    ''' Kept as MSXML keeps it, True when new; this replacement always loads before load returns.
+    ''' </summary>
+    Public Property async As Boolean = True
 
     Public Function load(ByVal Ruta As String) As Boolean
         Documento = New XmlDocument With {.XmlResolver = If(resolveExternals, New XmlUrlResolver, Nothing)}
