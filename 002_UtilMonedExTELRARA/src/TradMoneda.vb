@@ -452,10 +452,6 @@ Public Class TradMoneda
         Grupo = 1
         i = 1
         Dim num As Integer
-        ' uni receives the first (hundreds) digit of each three-digit group and cen the last
-        ' (units) digit. The calls below pass them as Centena(cen, dec, uni), Decena(cen, dec) and
-        ' Unidad(cen, dec), so each helper's own parameters get the right digit. Keep these names
-        ' and the call order in step.
         Dim uni, dec, cen As Integer
         Dim TxtUnidad, TxtDecena, TxtCentena, Miles, GrupoNumeros As String
         GrupoNumeros = ""
@@ -470,21 +466,21 @@ Public Class TradMoneda
                 num = Val(Mid(Aux, i, 1))
                 Select Case Indice2
                     Case 1
-                        uni = num
+                        cen = num
                     Case 2
                         dec = num
                     Case 3
-                        cen = num
+                        uni = num
                 End Select
                 Indice2 = Indice2 + 1
                 i = i + 1
             Loop
-            TxtCentena = Centena(cen, dec, uni)
-            TxtDecena = Decena(cen, dec)
-            TxtUnidad = Unidad(cen, dec)
+            TxtCentena = Centena(uni, dec, cen)
+            TxtDecena = Decena(uni, dec)
+            TxtUnidad = Unidad(uni, dec)
             Select Case Grupo
                 Case 1
-                    If uni + dec = 0 And cen = 1 Then
+                    If cen + dec = 0 And uni = 1 Then
                         Miles = "billon, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "billones, "
@@ -502,7 +498,7 @@ Public Class TradMoneda
                     ' Hundreds and tens zero with a units digit of 1 and no thousands of millions
                     ' means exactly one million, which takes the singular; 1001000000 is "mil un
                     ' millones".
-                    If uni + dec = 0 And cen = 1 And Val(Mid(Aux, 4, 3)) = 0 Then
+                    If cen + dec = 0 And uni = 1 And Val(Mid(Aux, 4, 3)) = 0 Then
                         Miles = "millon, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "millones, "
@@ -545,21 +541,21 @@ Public Class TradMoneda
                 num = Val(Mid(Aux, i, 1))
                 Select Case Indice2
                     Case 1
-                        uni = num
+                        cen = num
                     Case 2
                         dec = num
                     Case 3
-                        cen = num
+                        uni = num
                 End Select
                 Indice2 = Indice2 + 1
                 i = i + 1
             Loop
-            TxtCentena = Centena(cen, dec, uni)
-            TxtDecena = Decena(cen, dec)
-            TxtUnidad = Unidad(cen, dec)
+            TxtCentena = Centena(uni, dec, cen)
+            TxtDecena = Decena(uni, dec)
+            TxtUnidad = Unidad(uni, dec)
             Select Case Grupo
                 Case 1
-                    If uni + dec = 0 And cen = 1 Then
+                    If cen + dec = 0 And uni = 1 Then
                         Miles = "trillon, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "trillones, "
@@ -567,15 +563,15 @@ Public Class TradMoneda
                 ' This is the same walk as NumLet, but group 1 is named trillon and group 2
                 ' billon, where NumLet uses billon and mil millones.
                 Case 2
-                    If uni + dec = 0 And cen = 1 Then
+                    If cen + dec = 0 And uni = 1 Then
                         Miles = "billon, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "billones, "
                     End If
                 Case 3
-                    If uni + dec = 0 And cen = 1 Then
+                    If cen + dec = 0 And uni = 1 Then
                         Miles = "millon, "
-                    ElseIf uni > 0 Or dec > 0 Or cen > 1 Then
+                    ElseIf cen > 0 Or dec > 0 Or uni > 1 Then
                         Miles = "millones, "
                     End If
                 Case 4
@@ -617,35 +613,35 @@ Public Class TradMoneda
                 num = Val(Mid(Aux, i, 1))
                 Select Case Indice2
                     Case 1
-                        uni = num
+                        cen = num
                     Case 2
                         dec = num
                     Case 3
-                        cen = num
+                        uni = num
                 End Select
                 Indice2 = Indice2 + 1
                 i = i + 1
             Loop
-            centena = CentenaIng(cen, dec, uni)
-            decena = DecenaIng(cen, dec)
-            unidad = UnidadIng(cen, dec)
+            centena = CentenaIng(uni, dec, cen)
+            decena = DecenaIng(uni, dec)
+            unidad = UnidadIng(uni, dec)
             Select Case Grupo
                 Case 1
-                    If uni + dec = 0 And cen = 1 Then
+                    If cen + dec = 0 And uni = 1 Then
                         Miles = "trillion, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "trillions, "
                     End If
                 Case 2
-                    If uni + dec = 0 And cen = 1 Then
+                    If cen + dec = 0 And uni = 1 Then
                         Miles = "billion, "
                     ElseIf uni + dec + cen >= 1 Then
                         Miles = "billions, "
                     End If
                 Case 3
-                    If uni + dec = 0 And cen = 1 Then
+                    If cen + dec = 0 And uni = 1 Then
                         Miles = "million, "
-                    ElseIf uni > 0 Or dec > 0 Or cen > 1 Then
+                    ElseIf cen > 0 Or dec > 0 Or uni > 1 Then
                         Miles = "millions, "
                     End If
                 Case 4
