@@ -3,7 +3,7 @@ Imports UtilMonedExTELRARA
 
 Public Class TradMonedaTests
 
-    ' NumLet, NumLetDEsp and NumLetDIng are Private: called by name, behind ValidaUsuario.
+    ' NumLet, NumLetDEsp and NumLetDIng are not Public: called by name, behind ValidaUsuario.
     Private Shared Function Letras(Rutina As String, Importe As Double) As String
         Return GetType(TradMoneda).GetMethod(Rutina, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New TradMoneda, New Object() {Importe})
     End Function

@@ -1,5 +1,4 @@
 Imports ZalveRen.Enlaces
-Imports System.Runtime.InteropServices.Marshal, System.IO, Microsoft.VisualBasic.Conversion
 Imports System.IO.File
 <ComClass(TradMoneda.ClassId, TradMoneda.InterfaceId, TradMoneda.EventsId)>
 Public Class TradMoneda
@@ -152,7 +151,7 @@ Public Class TradMoneda
         Dim LaMoneda As String = "Peso"
         Dim LaFraccion As String = "Centavo"
         ' Chooses the casing applied at the end: 1 is upper case, 2 lower case and 3 proper case.
-        Dim TipoCaracEstrella As Integer = 1
+        Dim CapAlt As Integer = 1
         Dim AparecerAsterisco As String = "*****("
         Dim AparecerAsterisco2 As String = ")*****"
         Dim Resultado As String
@@ -171,7 +170,7 @@ Public Class TradMoneda
             Resultado = Resultado & NumLet(Val(Left(Decimales, 15)))
             ' An integer part of 1 (1.00 to 1.99) takes the singular currency name. Amounts below
             ' 1 were already handled above.
-            If Val(Decimales) = 1 Or Val(Decimales) < 2 Then
+            If Val(Decimales) < 2 Then
                 Resultado = Resultado & LaMoneda & " "
             ElseIf Val(Mid(Decimales, 4, 12)) = 0 Or Val(Mid(Decimales, 10, 6)) = 0 Then
                 Resultado = Resultado & "de " & Plural(LaMoneda) & " "
@@ -196,7 +195,7 @@ Public Class TradMoneda
             Resultado = Resultado & Right(Decimales, 2) & "/100 M. N."
         End If
         Resultado = Resultado & AparecerAsterisco2
-        Select Case TipoCaracEstrella
+        Select Case CapAlt
             Case 1
                 Resultado = StrConv(Resultado, vbUpperCase)
             Case 2
@@ -235,7 +234,7 @@ Public Class TradMoneda
             Resultado = Resultado & "cero " & Plural(LaMoneda) & " "
         Else
             Resultado = Resultado & NumLetDEsp(Val(Left(Decimales, 15)))
-            If Val(Decimales) = 1 Or Val(Decimales) < 2 Then
+            If Val(Decimales) < 2 Then
                 Resultado = Resultado & LaMoneda & " "
             ElseIf Val(Mid(Decimales, 4, 12)) = 0 Or Val(Mid(Decimales, 10, 6)) = 0 Then
                 Resultado = Resultado & "de " & Plural(LaMoneda) & " "
@@ -293,7 +292,7 @@ Public Class TradMoneda
             Resultado = Resultado & "zero" & " " & PluralIng(LaMoneda) & " "
         Else
             Resultado = Resultado & NumLetDIng(Val(Left(Decimales, 15)))
-            If Val(Decimales) = 1 Or Val(Decimales) < 2 Then
+            If Val(Decimales) < 2 Then
                 Resultado = Resultado & LaMoneda & " "
             ElseIf Val(Mid(Decimales, 4, 12)) = 0 Or Val(Mid(Decimales, 10, 6)) = 0 Then
                 Resultado = Resultado & "of" & " " & PluralIng(LaMoneda) & " "
@@ -355,7 +354,7 @@ Public Class TradMoneda
             Resultado = Resultado & "cero " & Plural(LaMoneda) & " "
         Else
             Resultado = Resultado & NumLet(Val(Left(Decimales, 15)))
-            If Val(Decimales) = 1 Or Val(Decimales) < 2 Then
+            If Val(Decimales) < 2 Then
                 Resultado = Resultado & LaMoneda & " "
             ElseIf Val(Mid(Decimales, 4, 12)) = 0 Or Val(Mid(Decimales, 10, 6)) = 0 Then
                 Resultado = Resultado & "de " & Plural(LaMoneda) & " "
@@ -413,7 +412,7 @@ Public Class TradMoneda
             Resultado = Resultado & "cero " & Plural(Objeto)
         Else
             Resultado = Resultado & NumLet(Val(Left(Decimales, 15)))
-            If Val(Decimales) = 1 Or Val(Decimales) < 2 Then
+            If Val(Decimales) < 2 Then
                 If Right(Objeto, 1) = "a" Or Right(Objeto, 1) = "A" Then
                     ' Turns the masculine "un" into "una" for objects ending in a. Left(…, 8)
                     ' keeps "*****(un" from "*****(un " (six prefix characters plus "un"), and
@@ -802,11 +801,7 @@ Public Class TradMoneda
         Dim Frase As String
         Select Case cen
             Case 1
-                If dec + uni = 0 Then
-                    Frase = "one hundred "
-                Else
-                    Frase = "one hundred "
-                End If
+                Frase = "one hundred "
             Case 2
                 Frase = "two hundred "
             Case 3
@@ -858,21 +853,19 @@ Public Class TradMoneda
             Case 2
                 Frase = "twenty "
             Case 3
-                ' These capitals never reach callers, because every public converter upper-cases
-                ' its whole result.
-                Frase = "Thirty "
+                Frase = "thirty "
             Case 4
-                Frase = "Forty "
+                Frase = "forty "
             Case 5
-                Frase = "Fifty "
+                Frase = "fifty "
             Case 6
-                Frase = "Sixty "
+                Frase = "sixty "
             Case 7
-                Frase = "Seventy "
+                Frase = "seventy "
             Case 8
-                Frase = "Eighty "
+                Frase = "eighty "
             Case 9
-                Frase = "Ninety "
+                Frase = "ninety "
             Case Else
                 Frase = ""
         End Select
@@ -915,16 +908,11 @@ Public Class TradMoneda
     ''' Always appends "s," whatever the last letter, so "Cent" gives "Cents,".
     ''' </summary>
     Private Function PluralIng(ByVal Palabra As String) As String
-        Dim Frase As String, Pos As Integer
+        Dim Frase As String
 
         Frase = ""
         If Len(Trim(Palabra)) > 0 Then
-            Pos = InStr(1, "aeiou", Right(Palabra, 1), vbTextCompare)
-            If Pos > 0 Then
-                Frase = Palabra & "s,"
-            Else
-                Frase = Palabra & "s,"
-            End If
+            Frase = Palabra & "s,"
         End If
         PluralIng = Frase
 
