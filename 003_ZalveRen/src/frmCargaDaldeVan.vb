@@ -586,7 +586,7 @@ Public Class frmCargaDaldeVan
     End Sub
 
     Private Sub StartEmail()
-        Dim Container, ContainerSubject As StringBuilder
+        Dim Subject, Body As StringBuilder
         Dim MiPortapapeles As String, MisDatosTemp, EstatusLicencia As String
         MiPortapapeles = ""
         ' The clipboard serves as a buffer. The equipment data is placed on it and then read back
@@ -610,20 +610,20 @@ Public Class frmCargaDaldeVan
         Clipboard.Clear()
         Clipboard.SetDataObject(MiPortapapeles)
         MessageBox.Show("Estos son los datos copiados a la memoria de su Equipo: " & Chr(34) & MiPortapapeles & Chr(34) & " Usted debe modificarlos en acuerdo a su propia conveniencia.", "PEGUE CON LAS TECLAS: Ctrl+V Y MODIFIQUE LOS DATOS PROCEDENTES")
-        Container = New StringBuilder()
-        ContainerSubject = New StringBuilder()
+        Subject = New StringBuilder()
+        Body = New StringBuilder()
 
 
         Try
             ' The mailto query must start with "?" and later fields must use "&". Swapping the
             ' order of these appends breaks the link.
-            Container.Append("?subject=")
-            Container.Append("Solicito la INFORMACIÓN para el Licenciamiento de AS-FisCalc XL: ")
-            ContainerSubject.Append("&body=")
+            Subject.Append("?subject=")
+            Subject.Append("Solicito la INFORMACIÓN para el Licenciamiento de AS-FisCalc XL: ")
+            Body.Append("&body=")
 
             ' The clipboard is read back here, so the body is the message built above.
-            ContainerSubject.Append(Clipboard.GetText())
-            System.Diagnostics.Process.Start("mailto:solicitosoporte@velvavo.mx" + Container.ToString() + ContainerSubject.ToString())
+            Body.Append(Clipboard.GetText())
+            System.Diagnostics.Process.Start("mailto:solicitosoporte@velvavo.mx" + Subject.ToString() + Body.ToString())
         Catch ex As Exception
             ' Do nothing
         End Try
