@@ -654,7 +654,7 @@ Public Class frmCargaDaldeVan
     ''' The form and both labels share these handlers. e.X and e.Y are relative to the control
     ''' pressed, so the anchor point is recorded per control.
     ''' </summary>
-    Private Sub SerialKeyWrapper_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown, lblExpires.MouseDown, lblRegStatus.MouseDown
+    Private Sub Me_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown, lblExpires.MouseDown, lblRegStatus.MouseDown
 
         isMouseDown = 1
         MyX = e.X
@@ -662,7 +662,7 @@ Public Class frmCargaDaldeVan
         Me.Cursor = Cursors.NoMove2D
     End Sub
 
-    Private Sub SerialKeyWrapper_MouseMove(sender As Object, e As MouseEventArgs) Handles Me.MouseMove, lblExpires.MouseMove, lblRegStatus.MouseMove
+    Private Sub Me_MouseMove(sender As Object, e As MouseEventArgs) Handles Me.MouseMove, lblExpires.MouseMove, lblRegStatus.MouseMove
         MoveForm(e)
     End Sub
 
@@ -690,7 +690,7 @@ Public Class frmCargaDaldeVan
         End If
     End Sub
 
-    Private Sub SerialKeyWrapper_MouseUp(sender As Object, e As MouseEventArgs) Handles Me.MouseUp, lblExpires.MouseUp, lblRegStatus.MouseUp
+    Private Sub Me_MouseUp(sender As Object, e As MouseEventArgs) Handles Me.MouseUp, lblExpires.MouseUp, lblRegStatus.MouseUp
         isMouseDown = 0
         Me.Cursor = Cursors.Default
     End Sub
