@@ -29,8 +29,8 @@ Public Module Enlaces
     End Function
 
     Public Function DamElIDEquipo(ByVal RFC As String, ByVal TipoDeDato As Integer) As String
-        Dim DelNuevos As New TELRARACodEquip.TELRARACodEquip
-        Return (DelNuevos.DameSerieDelEquipo(RFC, TipoDeDato))
+        Dim NuevoCodEquip As New TELRARACodEquip.TELRARACodEquip
+        Return NuevoCodEquip.DameSerieDelEquipo(RFC, TipoDeDato)
     End Function
 
     Public Function EscribeRegedTELRARA(ByVal SubLlave As String, ByVal NombreDato As String, ByVal ValorDato As String) As String
