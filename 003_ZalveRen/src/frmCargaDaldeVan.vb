@@ -623,7 +623,7 @@ Public Class frmCargaDaldeVan
 
             ' The clipboard is read back here, so the body is the message built above.
             Body.Append(Clipboard.GetText())
-            System.Diagnostics.Process.Start("mailto:solicitosoporte@velvavo.mx" + Subject.ToString() + Body.ToString())
+            System.Diagnostics.Process.Start("mailto:" + mc_strSupportEmail + Subject.ToString() + Body.ToString())
         Catch ex As Exception
             ' Do nothing
         End Try
