@@ -1,6 +1,5 @@
 Imports System.IO
 Imports ZalveRen.Enlaces
-Imports TELRARACodEquipo.ConectoresEquipoTELRARA
 ''' <summary>
 ''' Shared module state: the encrypted serials and IDentdelEquipo are kept here. ElIDgenerado1 to
 ''' ElIDgenerado5 must be filled before EscribeSeries runs.
