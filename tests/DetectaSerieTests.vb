@@ -12,7 +12,7 @@ Public Class DetectaSerieTests
 
     <Fact>
     Public Sub SinLicenciaElInicioNoEncuentraLaVerificacion()
-        ' Form1_Load goes on only with "041712" or "000000"; with no licence stored it refuses.
+        ' DetectaIDEquipo_Load goes on only with "041712" or "000000"; with no licence stored it refuses.
         Assert.Equal(0, ConectoresEquipoTELRARA.TipoTlacNac)
         Assert.Equal("", DetectaIDEquipo.DameLaVerificacion())
     End Sub
@@ -37,7 +37,7 @@ Public Class DetectaSerieTests
         CriptPass.EscribeSeries()
         ' A second call with the same series compares them with what is stored and changes nothing.
         CriptPass.EscribeSeries()
-        ' Form1_Load: 1 and 5 from DameRegedTELRARA, then ActualizaSeries reads the others.
+        ' DetectaIDEquipo_Load: 1 and 5 from DameRegedTELRARA, then ActualizaSeries reads the others.
         Dim Ruta As String = DetectaIDEquipo.CarpetaBaseLic & DetectaIDEquipo.SeccionDeLicInstal
         DetectaIDEquipo.Intento1 = Enlaces.DameRegedTELRARA(Ruta, DetectaIDEquipo.SerieInicial)
         DetectaIDEquipo.Intento5 = Enlaces.DameRegedTELRARA(Ruta, DetectaIDEquipo.SerieAsignada)

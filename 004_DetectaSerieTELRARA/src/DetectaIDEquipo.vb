@@ -268,7 +268,7 @@ Public Class DetectaIDEquipo
             MsgBox(ex.Message.ToString, vbCritical)
         End Try
     End Sub
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DetectaIDEquipo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim RutaXP As String = "zZacev20OPSW+RL84SbOdA=="
         Dim ruta1 As String = DesencriptaTELRARA(TipoTlacNac, RutaXP)
         Dim ElRfcEntrado As String = txtIngreseRFC.Text
@@ -588,7 +588,7 @@ Public Class DetectaIDEquipo
     Private Declare Function ReleaseCapture Lib "user32" Alias "ReleaseCapture" _
     () As Integer
 
-    Private Sub ControlCalcs_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub DetectaIDEquipo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Mover_Formulario(Me)
         End If
