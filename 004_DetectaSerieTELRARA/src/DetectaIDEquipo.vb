@@ -1,6 +1,5 @@
 Imports ZalveRen.Enlaces
 Imports TELRARACodEquipo.SntzLicTELRARA
-Imports System.Runtime.InteropServices
 Imports System.IO
 
 ''' <summary>

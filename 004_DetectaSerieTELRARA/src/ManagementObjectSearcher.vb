@@ -3,9 +3,9 @@
 ''' </summary>
 Friend Class ManagementObjectSearcher
 
-    Private _p1 As String
+    Private _Consulta As String
 
-    Public Sub New(p1 As String)
-        Me._p1 = p1
+    Public Sub New(Consulta As String)
+        Me._Consulta = Consulta
     End Sub
 End Class
