@@ -1,13 +1,11 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.VisualBasic.FileSystem
 Imports System.Runtime.CompilerServices
 Imports ExcelDna.Integration
 Imports Microsoft.Win32
 Imports UtilerCodEqTELRARA
 Imports System.Security.Cryptography
-Imports System
 
 Partial Public Module LasUtilerias
 

@@ -1,7 +1,5 @@
 Imports ExcelDna.Integration
 
-Imports System.Exception
-
 Partial Public Module LasUtilerias
 
 
