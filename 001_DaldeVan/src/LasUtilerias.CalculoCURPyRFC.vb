@@ -26,11 +26,11 @@ Partial Public Module LasUtilerias
             Dim StrConsonantes As String
             ' "yyMMdd" turns 7 Mar 1985 into "850307".
             Dim StrFecha As String = Format(FechaDeNacimiento, "yyMMdd")
-            Dim Vocales As String = ""
+            Dim Clave As String = ""
             Dim Consonante1 As String = ""
             Dim Consonante2 As String = ""
-            Dim Vocal1 As String = ""
-            Dim ApOriginal As String
+            Dim ConsonanteNombre As String = ""
+            Dim NombreOriginal As String
 
             Dim ClavePais As String
             ' Births before 2000 get "0" and births from 2000 on get "A". For example, 1999 gives
@@ -42,9 +42,9 @@ Partial Public Module LasUtilerias
             End If
 
             Nombre = QuitaAcento(Nombre)
-            ' ApOriginal keeps the given name before the MARIA/JOSE substitution. The
+            ' NombreOriginal keeps the given name before the MARIA/JOSE substitution. The
             ' name-consonant loop reads it, and so does the RFC homoclave.
-            ApOriginal = Nombre
+            NombreOriginal = Nombre
             ' Only these exact whole strings are replaced by the other given name. A name such as
             ' "MARIA JOSEFA" passes through unchanged.
             If Nombre = "MARIA JOSE" Or Nombre = "MA JOSE" Or Nombre = "MARIA J" Then
@@ -73,26 +73,26 @@ Partial Public Module LasUtilerias
                 ' name prefix.
                 If Len(ApellidoPaterno) > 0 And Len(ApellidoMaterno) > 0 Then
                     If Len(ApellidoPaterno) < 3 Then
-                        Vocales = ApellidoCorto(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ApellidoCorto(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     Else
-                        Vocales = ArmaCURP(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ArmaCURP(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     End If
                 ElseIf Len(ApellidoPaterno) > 0 And Len(ApellidoMaterno) = 0 Then
                     If Len(ApellidoPaterno) < 3 Then
-                        Vocales = ApellidoCorto(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ApellidoCorto(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     Else
-                        Vocales = UnApellido(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = UnApellido(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     End If
                 ElseIf Len(ApellidoPaterno) = 0 And Len(ApellidoMaterno) > 0 Then
                     If Len(ApellidoMaterno) < 3 Then
-                        Vocales = ApellidoCorto(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ApellidoCorto(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     Else
-                        Vocales = UnApellido(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = UnApellido(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     End If
                 End If
                 ' Forbidden-word replacement works on the name and date part only, before sex,
                 ' state and the rest are appended.
-                Vocales = QuitaProhibidas(Vocales)
+                Clave = QuitaProhibidas(Clave)
                 Dim k, m, n As Integer
                 ' Any other value is kept as given and goes into the code unchanged.
                 Select Case HoM
@@ -130,7 +130,7 @@ Partial Public Module LasUtilerias
                             ' empty search string returns 1. The result then becomes "X" and the
                             ' loop exits.
                             If InStr(StrConsonantes, Mid(ApellidoPaterno, k, 1)) = 0 Then
-                                Consonante1 = CStr("")
+                                Consonante1 = ""
                                 If Consonante1 = "" Or Consonante1 = "Ñ" Then
                                     Consonante1 = "X"
                                 End If
@@ -158,7 +158,7 @@ Partial Public Module LasUtilerias
                             End If
                         Else
                             If InStr(StrConsonantes, Mid(ApellidoMaterno, m, 1)) = 0 Then
-                                Consonante2 = CStr("")
+                                Consonante2 = ""
                                 If Consonante2 = "" Or Consonante2 = "Ñ" Then
                                     Consonante2 = "X"
                                 End If
@@ -172,33 +172,32 @@ Partial Public Module LasUtilerias
                         End If
                     Next
                 End If
-                ' Vocal1 receives the given name's first consonant after the first letter, or X
-                ' when there is none.
-                For n = 2 To Len(ApOriginal)
-                    If Left(ApOriginal, 2) = "CH" Or Left(ApOriginal, 2) = "LL" Then
-                        If InStr(StrConsonantes, Mid(ApOriginal, n, 1)) > 0 Then
-                            Vocal1 = Mid(ApOriginal, n, 1)
-                            If Vocal1 = "" Or Vocal1 = "Ñ" Then
-                                Vocal1 = "X"
+                ' The given name's first consonant after its first letter, or X when there is none.
+                For n = 2 To Len(NombreOriginal)
+                    If Left(NombreOriginal, 2) = "CH" Or Left(NombreOriginal, 2) = "LL" Then
+                        If InStr(StrConsonantes, Mid(NombreOriginal, n, 1)) > 0 Then
+                            ConsonanteNombre = Mid(NombreOriginal, n, 1)
+                            If ConsonanteNombre = "" Or ConsonanteNombre = "Ñ" Then
+                                ConsonanteNombre = "X"
                             End If
                             Exit For
                         End If
                     Else
                         If InStr(StrConsonantes, Mid(Nombre, n, 1)) > 0 Then
-                            Vocal1 = Mid(Nombre, n, 1)
-                            If Vocal1 = "" Or Vocal1 = "Ñ" Then
-                                Vocal1 = "X"
+                            ConsonanteNombre = Mid(Nombre, n, 1)
+                            If ConsonanteNombre = "" Or ConsonanteNombre = "Ñ" Then
+                                ConsonanteNombre = "X"
                             End If
                             Exit For
                         End If
                     End If
                 Next
-                If Vocal1 = "" Then Vocal1 = "X"
+                If ConsonanteNombre = "" Then ConsonanteNombre = "X"
                 ' The suffix order is sex, state, paternal consonant, maternal consonant, name
                 ' consonant, century character.
-                Vocales += HoM & Estado & Consonante1 & Consonante2 & Vocal1 & ClavePais
+                Clave += HoM & Estado & Consonante1 & Consonante2 & ConsonanteNombre & ClavePais
                 ' The check digit covers every character before it.
-                CalculaCURP = Vocales & DigitoVerificador(Vocales)
+                CalculaCURP = Clave & DigitoVerificador(Clave)
             End If
         Else
             MsgBox("El Sistema NO fue instalado" & vbCrLf & "correctamente, favor de reinstalarlo", MsgBoxStyle.Critical, "AS-FisCalc XL")
@@ -212,11 +211,11 @@ Partial Public Module LasUtilerias
         ' the stripped values here are not trimmed.
         If IO.File.Exists(InternoEnDll) Then
             Dim StrFecha As String = Format(FechaDeNacimiento, "yyMMdd")
-            Dim Homoclave As String = ""
-            Dim ApOriginal As String
+            Dim Clave As String = ""
+            Dim NombreOriginal As String
 
             Nombre = QuitaAcento(Nombre)
-            ApOriginal = Nombre
+            NombreOriginal = Nombre
 
             If Nombre = "MARIA JOSE" Or Nombre = "MA JOSE" Or Nombre = "MARIA J" Then
                 Nombre = "JOSE"
@@ -236,31 +235,31 @@ Partial Public Module LasUtilerias
                 ApellidoMaterno = ApellidoMaternoTemp
                 If Len(ApellidoPaterno) > 0 And Len(ApellidoMaterno) > 0 Then
                     If Len(ApellidoPaterno) < 3 Then
-                        Homoclave = ApellidoCortoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ApellidoCortoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     Else
-                        Homoclave = ArmaRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ArmaRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     End If
                 ElseIf Len(ApellidoPaterno) > 0 And Len(ApellidoMaterno) = 0 Then
                     If Len(ApellidoPaterno) < 3 Then
-                        Homoclave = ApellidoCortoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ApellidoCortoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     Else
-                        Homoclave = UnApellidoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = UnApellidoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     End If
                 ElseIf Len(ApellidoPaterno) = 0 And Len(ApellidoMaterno) > 0 Then
                     If Len(ApellidoMaterno) < 3 Then
-                        Homoclave = ApellidoCortoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = ApellidoCortoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     Else
-                        Homoclave = UnApellidoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
+                        Clave = UnApellidoRFC(Nombre, ApellidoPaterno, ApellidoMaterno, StrFecha)
                     End If
                 End If
-                Homoclave = QuitaProhibidaRFC(Homoclave)
+                Clave = QuitaProhibidaRFC(Clave)
 
                 ' The homoclave is computed from the unsubstituted name and the unstripped
                 ' surnames, then the check digit covers the whole string.
-                Homoclave &= HomoclaveRFC(ApOriginal, AP, AM)
+                Clave &= HomoclaveRFC(NombreOriginal, AP, AM)
 
                 'CALCULAMOS EL DIGITO VERIFICADOR 
-                Return Homoclave & DigitoVerificadorRFC(Homoclave)
+                Return Clave & DigitoVerificadorRFC(Clave)
             End If
         Else
             MsgBox("El Sistema NO fue instalado" & vbCrLf & "correctamente, favor de reinstalarlo", MsgBoxStyle.Critical, "AS-FisCalc XL")
