@@ -55,12 +55,12 @@ Partial Public Module LasUtilerias
         UnApellido = StrLetNom & sInicial & strFecha
     End Function
     Private Function UnApellidoRFC(ByRef Nombre As String, ByRef ApellidoPaterno As String, ByRef ApellidoMaterno As String, strFecha As String) As String
-        Dim Vocal As String, strLetAPat As String, strLetAMat As String, sInicial As String
+        Dim Letras As String, strLetAPat As String, strLetAMat As String, sInicial As String
         Dim Counter As Integer, uLetNom As String
-        ' Despite the name, Vocal holds every letter A to Z, so the second character is the next
-        ' letter of any kind; Ñ and anything outside A to Z is skipped. Paternal "PEREZ" alone
-        ' with name "JUAN" gives "PEJU" followed by the date.
-        Vocal = "ABCDEFGHIJKLMNOPQRSTUVWXYZ"
+        ' The second character is the next letter of any kind, vowel or not; Ñ and anything
+        ' outside A to Z is skipped. Paternal "PEREZ" alone with name "JUAN" gives "PEJU" followed
+        ' by the date.
+        Letras = "ABCDEFGHIJKLMNOPQRSTUVWXYZ"
         Dim StrLetNom As String, Inicial As String = ""
         StrLetNom = ""
         Select Case True
@@ -71,7 +71,7 @@ Partial Public Module LasUtilerias
                     strLetAPat = Left(ApellidoPaterno, 1)
                 End If
                 For Counter = 2 To Len(ApellidoPaterno)
-                    If (InStr(Vocal, Mid(ApellidoPaterno, Counter, 1)) > 0) Then
+                    If (InStr(Letras, Mid(ApellidoPaterno, Counter, 1)) > 0) Then
                         Inicial = Mid(ApellidoPaterno, Counter, 1)
                         Exit For
                     End If
@@ -88,7 +88,7 @@ Partial Public Module LasUtilerias
                     strLetAMat = Left(ApellidoMaterno, 1)
                 End If
                 For Counter = 2 To Len(ApellidoMaterno)
-                    If (InStr(Vocal, Mid(ApellidoMaterno, Counter, 1)) > 0) Then
+                    If (InStr(Letras, Mid(ApellidoMaterno, Counter, 1)) > 0) Then
                         Inicial = Mid(ApellidoMaterno, Counter, 1)
                         Exit For
                     End If
@@ -106,7 +106,7 @@ Partial Public Module LasUtilerias
         End If
         Inicial = ""
         For Counter = 2 To Len(Nombre)
-            If (InStr(Vocal, Mid(Nombre, Counter, 1)) > 0) Then
+            If (InStr(Letras, Mid(Nombre, Counter, 1)) > 0) Then
                 Inicial = Mid(Nombre, Counter, 1)
                 Exit For
             End If
