@@ -231,20 +231,20 @@ Partial Public Module LasUtilerias
                               ByRef ApellidoMaterno As String, ByVal strFecha As String) As String
 
         Dim strVocales As String
-        Dim strOxL1 As String ' Letra 1ª del apellido Paterno
-        Dim strOxL2 As String ' Vocal en el apellido Paterno
-        Dim strOxL3 As String ' Letra 1ª del apellido Materno o X
-        Dim strOxL4 As String ' Letra 1ª del Nombres o X
+        Dim LetraPaterno As String
+        Dim VocalPaterno As String
+        Dim LetraMaterno As String
+        Dim LetraNombre As String
         Dim L As Integer
 
         strVocales = "AEIOU"
-        strOxL2 = ""
+        VocalPaterno = ""
 
         'Saca la Letra 1ª del apellido Paterno
         If Left(ApellidoPaterno, 1) = "Ñ" Then
-            strOxL1 = "X"
+            LetraPaterno = "X"
         Else
-            strOxL1 = Left(ApellidoPaterno, 1)
+            LetraPaterno = Left(ApellidoPaterno, 1)
         End If
 
         'Saca la Vocal en el Apellido Paterno
@@ -252,53 +252,53 @@ Partial Public Module LasUtilerias
             ' The loop starts at 2, so the first letter is never taken as the vowel. Only
             ' uppercase A, E, I, O, U match; for example, "GOMEZ" gives "O".
             If InStr(strVocales, Mid(ApellidoPaterno, L, 1)) > 0 Then
-                strOxL2 = Mid(ApellidoPaterno, L, 1)
+                VocalPaterno = Mid(ApellidoPaterno, L, 1)
                 Exit For
             End If
         Next L
         ' A surname with no vowel after its first letter gives "X".
-        If strOxL2 = "" Then strOxL2 = "X"
+        If VocalPaterno = "" Then VocalPaterno = "X"
 
         'Saca la letra 1ª del apellido Materno o X
         If Left(ApellidoMaterno, 1) = "Ñ" Then
-            strOxL3 = "X"
+            LetraMaterno = "X"
         Else
-            strOxL3 = Left(ApellidoMaterno, 1)
+            LetraMaterno = Left(ApellidoMaterno, 1)
         End If
 
         'Saca la letra 1ª del nombre o X
         If Left(Nombre, 1) = "Ñ" Then
-            strOxL4 = "X"
+            LetraNombre = "X"
         Else
-            strOxL4 = Left(Nombre, 1)
+            LetraNombre = Left(Nombre, 1)
         End If
 
         ' Left of an empty part adds nothing, so the prefix has four letters only when all three
         ' parts are non-empty.
-        ArmaCURP = strOxL1 & strOxL2 & strOxL3 & strOxL4 & strFecha
+        ArmaCURP = LetraPaterno & VocalPaterno & LetraMaterno & LetraNombre & strFecha
 
     End Function
 
     Private Function ArmaRFC(ByRef Nombre As String, ByRef ApellidoPaterno As String,
                              ByRef ApellidoMaterno As String, ByVal strFecha As String) As String
         Dim strVocales As String
-        Dim strOxL2 As String ' Vocal en el apellido Paterno
+        Dim VocalPaterno As String
         Dim L As Integer
 
         strVocales = "AEIOU"
-        strOxL2 = ""
+        VocalPaterno = ""
 
         'Saca la Vocal en el Apellido Paterno
         For L = 2 To Len(ApellidoPaterno)
             If InStr(strVocales, Mid(ApellidoPaterno, L, 1)) > 0 Then
-                strOxL2 = Mid(ApellidoPaterno, L, 1)
+                VocalPaterno = Mid(ApellidoPaterno, L, 1)
                 Exit For
             End If
         Next L
 
         ' Unlike ArmaCURP, Ñ is not turned into X and no "X" replaces a missing vowel, so an empty
-        ' strOxL2 shortens the prefix.
-        ArmaRFC = Left(ApellidoPaterno, 1) & strOxL2 & Left(ApellidoMaterno, 1) & Left(Nombre, 1) & strFecha
+        ' VocalPaterno shortens the prefix.
+        ArmaRFC = Left(ApellidoPaterno, 1) & VocalPaterno & Left(ApellidoMaterno, 1) & Left(Nombre, 1) & strFecha
 
     End Function
 
