@@ -8,7 +8,7 @@ Partial Public Module LasUtilerias
                                  ByVal ApellidoMaterno As String)
         Dim intIndice As Integer
         Dim intIndice1 As Integer
-        If Nombre.Split(CType(" ", Char())).Length > 0 Then
+        If Nombre.Split(" "c).Length > 0 Then
             For intIndice = LBound(strArOtrasPalab) To UBound(strArOtrasPalab)
                 Nombre = Replace(Nombre, strArOtrasPalab(intIndice), "")
             Next
@@ -123,14 +123,14 @@ Partial Public Module LasUtilerias
 
         'Quitar más palabras
         If Len(Nombre) > 0 Then
-            If Nombre.Split(CType(" ", Char())).Length > 0 Then
+            If Nombre.Split(" "c).Length > 0 Then
                 For intIndice = LBound(strArPalabras) To UBound(strArPalabras)
                     Nombre = Replace(Nombre, strArPalabras(intIndice), "")
                 Next
             End If
         End If
         If Len(ApellidoPaterno) > 0 Then
-            If ApellidoPaterno.Split(CType(" ", Char())).Length > 0 Then
+            If ApellidoPaterno.Split(" "c).Length > 0 Then
                 For intIndice = LBound(strArPalabras) To UBound(strArPalabras)
                     ApellidoPaterno = Replace(ApellidoPaterno, strArPalabras(intIndice), "")
                 Next
@@ -140,7 +140,7 @@ Partial Public Module LasUtilerias
             ApellidoPaterno = ""
         End If
         If Len(ApellidoMaterno) > 0 Then
-            If ApellidoMaterno.Split(CType(" ", Char())).Length > 0 Then
+            If ApellidoMaterno.Split(" "c).Length > 0 Then
                 For intIndice = LBound(strArPalabras) To UBound(strArPalabras)
                     ApellidoMaterno = Replace(ApellidoMaterno, strArPalabras(intIndice), "")
                 Next
