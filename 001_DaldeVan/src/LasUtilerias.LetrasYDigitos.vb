@@ -341,12 +341,10 @@ Partial Public Module LasUtilerias
 
     Friend Function DigitoVerificadorRFC(ByRef strRFC As String) As String
         Dim strPatron, strTexto As String
-        Dim strCodigos As String
         Dim i, V As Integer
         Dim lngSuma, lngDV As Integer
 
         strPatron = "0123456789ABCDEFGHIJKLMN&OPQRSTUVWXYZ*Ñ"
-        strCodigos = ""
 
         For i = 1 To Len(strRFC)
             strTexto = Mid(strRFC, i, 1)
@@ -357,7 +355,6 @@ Partial Public Module LasUtilerias
             V = InStr(strPatron, strTexto) - 1
             ' Weights run from 13 for the first character down to 2 for the twelfth.
             lngSuma = lngSuma + V * (14 - i)
-            strCodigos = strCodigos & Format(V, "00")
         Next i
 
         If lngSuma Mod 11 = 0 Then
