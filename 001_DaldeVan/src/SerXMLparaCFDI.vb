@@ -78,7 +78,7 @@ Public Module SerXMLparaCFDI
         ' The path starts as "/" so that it is absolute. If the root is empty or "0", the query
         ' stays "/" and selects the document node rather than an element. The document node has no
         ' attribute list, so a root must always be given.
-        Dim GLosalSeccion As String = Separador
+        Dim RutaDelNodo As String = Separador
 
         ' A level given as "0" is treated the same as an empty string.
         If IDdelElementoRaiz = "0" Then IDdelElementoRaiz = ""
@@ -92,22 +92,22 @@ Public Module SerXMLparaCFDI
         ' level may itself contain "/", so "cfdi:Complemento/nomina12:Nomina" in one argument
         ' reaches deeper than four levels.
         If IDdelElementoRaiz <> "" And IDdeLaSeccion1 <> "" And IDdeLaSeccion2 <> "" And IDdeLaSeccion3 <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz & Separador &
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz & Separador &
                 IDdeLaSeccion1 & Separador & IDdeLaSeccion2 & Separador & IDdeLaSeccion3
         ElseIf IDdelElementoRaiz <> "" And IDdeLaSeccion1 <> "" And IDdeLaSeccion2 <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz & Separador &
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz & Separador &
                 IDdeLaSeccion1 & Separador & IDdeLaSeccion2
         ElseIf IDdelElementoRaiz <> "" And IDdeLaSeccion1 <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz & Separador & IDdeLaSeccion1
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz & Separador & IDdeLaSeccion1
         ElseIf IDdelElementoRaiz <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz
         End If
 
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
         'Colocamos en Modo lista la captura de datos
-        ListaDeNodos = DocumentoXML.selectNodes(GLosalSeccion)
+        ListaDeNodos = DocumentoXML.selectNodes(RutaDelNodo)
 
         For Each Nodo In ListaDeNodos
             DatoMostrado = Nodo.attributes.getNamedItem(Dato).text
@@ -212,12 +212,12 @@ Public Module SerXMLparaCFDI
         ' Seccion is appended as given, with its prefix and any further "/" steps. For example,
         ' "nomina12:Nomina" gives "/cfdi:Comprobante/cfdi:Complemento/nomina12:Nomina".
         Dim DatoMostrado As String 'Para generar la ruta y extraer el dato
-        Dim GLosalSeccion As String = "/cfdi:Comprobante/cfdi:Complemento/" & Seccion
+        Dim RutaDelNodo As String = "/cfdi:Comprobante/cfdi:Complemento/" & Seccion
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
         'Colocamos en Modo lista la captura de datos
-        ListaDeNodos = DocumentoXML.selectNodes(GLosalSeccion)
+        ListaDeNodos = DocumentoXML.selectNodes(RutaDelNodo)
 
         For Each Nodo In ListaDeNodos
             DatoMostrado = Nodo.attributes.getNamedItem(Dato).text
@@ -309,12 +309,12 @@ Public Module SerXMLparaCFDI
         Dim DatoMostrado As String 'Para generar la ruta y extraer el dato
         ' Seccion is appended under cfdi:Emisor as given. For example, "cfdi:DomicilioFiscal"
         ' gives "/cfdi:Comprobante/cfdi:Emisor/cfdi:DomicilioFiscal".
-        Dim GLosalSeccion As String = "/cfdi:Comprobante/cfdi:Emisor/" & Seccion
+        Dim RutaDelNodo As String = "/cfdi:Comprobante/cfdi:Emisor/" & Seccion
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
         'Colocamos en Modo lista la captura de datos
-        ListaDeNodos = DocumentoXML.selectNodes(GLosalSeccion)
+        ListaDeNodos = DocumentoXML.selectNodes(RutaDelNodo)
 
         For Each Nodo In ListaDeNodos
             DatoMostrado = Nodo.attributes.getNamedItem(Dato).text
@@ -438,7 +438,7 @@ Public Module SerXMLparaCFDI
     ''' </summary>
     Private Function XmlCFDiValorDeUnConcepto(Carpeta As String, Archivo As String,
                                               ConceptoIndexado As String, ElIndice As Integer, ElConcepto As String) As String
-        Dim elPlato As String
+        Dim DatoMostrado As String
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
         ListaDeNodos = DocumentoXML.getElementsByTagName(ConceptoIndexado)
@@ -446,9 +446,9 @@ Public Module SerXMLparaCFDI
         ' one parent. With two sections of three items each, index 3 is the first item of the
         ' second section. An index below 0 or past the last one gives Nothing from item, and so
         ' does an attribute the chosen item lacks; either way this line throws.
-        elPlato = ListaDeNodos.item(ElIndice).attributes.getNamedItem(ElConcepto).text
+        DatoMostrado = ListaDeNodos.item(ElIndice).attributes.getNamedItem(ElConcepto).text
 
-        Return elPlato
+        Return DatoMostrado
     End Function
 #End Region
 
