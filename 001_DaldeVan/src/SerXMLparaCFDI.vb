@@ -331,8 +331,6 @@ Public Module SerXMLparaCFDI
     ''' Counts matching elements anywhere in the receipt and returns the last index, not the count.
     ''' </summary>
     Private Function XmlCFDiContarLosIndices(Carpeta As String, Archivo As String, CampoIndexado As String) As String
-        Dim ConceptosEncontrados As String
-
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
@@ -344,8 +342,7 @@ Public Module SerXMLparaCFDI
         ' 4, one gives 0, and none gives -1. Callers pass indices from 0 up to and including this
         ' value to XmlValorDelConcepto. The Integer becomes a String here, so the cell receives
         ' text.
-        ConceptosEncontrados = ListaDeNodos.length - 1
-        Return ConceptosEncontrados
+        Return ListaDeNodos.length - 1
     End Function
 
 #End Region
@@ -415,8 +412,6 @@ Public Module SerXMLparaCFDI
     ''' example, five attributes give "5".
     ''' </summary>
     Private Function XmlCFDiContarLosConceptos(Carpeta As String, Archivo As String, ConceptoIndexado As String) As String
-        Dim ConceptosEncontrados As String
-
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
         ' The index is fixed at 0, so only the first item is measured.
@@ -428,8 +423,7 @@ Public Module SerXMLparaCFDI
         ' all items carry the same attributes, and an optional attribute missing from the first
         ' item is not counted. If no element has this tag name, item(0) gives Nothing and reading
         ' its attributes throws, so the cell shows an error rather than 0.
-        ConceptosEncontrados = ListaDeNodos.item(ElIndice).attributes.length
-        Return ConceptosEncontrados
+        Return ListaDeNodos.item(ElIndice).attributes.length
 
     End Function
 
