@@ -45,7 +45,7 @@ Partial Public Module LasUtilerias
         ' An omitted argument arrives as an empty string. Mapping it to "NO" makes a blank
         ' argument mean the fraction is not written in words.
         If TraducirFraccion = "" Then TraducirFraccion = "NO"
-        ConvLet = TradMoneda.ConvLet(CDbl(Importe), TraducirFraccion)
+        ConvLet = TradMoneda.ConvLet(Importe, TraducirFraccion)
 
     End Function
 
@@ -59,7 +59,7 @@ Partial Public Module LasUtilerias
 
         ' Unlike ConvLet, this function calls no ValidaUsuario before converting.
         If TraducirFraccion = "" Then TraducirFraccion = "NO"
-        ConvLetDSp = TradMoneda.ConvLetDSp(CDbl(Importe), TraducirFraccion)
+        ConvLetDSp = TradMoneda.ConvLetDSp(Importe, TraducirFraccion)
 
     End Function
 
@@ -76,7 +76,7 @@ Partial Public Module LasUtilerias
         ' Blank becomes "NO" here as in ConvLet. Only the other choice described for the argument,
         ' "SI", asks for the cents in words.
         If TraducirFraccion = "" Then TraducirFraccion = "NO"
-        ConvLetD = TradMoneda.ConvLetD(CDbl(Importe), TraducirFraccion)
+        ConvLetD = TradMoneda.ConvLetD(Importe, TraducirFraccion)
 
     End Function
 
@@ -89,7 +89,7 @@ Partial Public Module LasUtilerias
         Dim TradMoneda As New UtilMonedExTELRARA.TradMoneda
 
         If TraducirFraccion = "" Then TraducirFraccion = "NO"
-        ConvLetEu = TradMoneda.ConvLetEu(CDbl(Importe), TraducirFraccion)
+        ConvLetEu = TradMoneda.ConvLetEu(Importe, TraducirFraccion)
 
     End Function
 
@@ -105,7 +105,7 @@ Partial Public Module LasUtilerias
 
         ' No fraction argument here. The object name is passed as typed and should be in singular
         ' form.
-        ConvNumObj = TradMoneda.ConvNumObj(CDbl(Importe), Objeto)
+        ConvNumObj = TradMoneda.ConvNumObj(Importe, Objeto)
 
     End Function
 
