@@ -38,10 +38,7 @@ Partial Public Module LasUtilerias
     ''' value just before returning it.
     ''' </summary>
     Private strRetorno As String = String.Empty
-    ''' <summary>
-    ''' Nothing assigned to an Integer is 0.
-    ''' </summary>
-    Private intRetorno As Integer = Nothing
+    Private intRetorno As Integer = 0
 
     ''' <summary>
     ''' Every entry ends in a space, so it matches only a whole word followed by more text, and not
