@@ -193,20 +193,20 @@ Partial Public Module LasUtilerias
     Public Function EncriptaPorRFC(<ExcelArgument(Description:="Es el dato contenido en la Celda de origen, que va a ser encriptado en BASE al RFC del Suscriptor, el resultado puede ser desvinculado del Origen que incluso puede eliminarse")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominRFC As String
-        Dim DesencriptaRFC As String
+        Dim ElRFC As String
+        Dim RFCCifrado As String
 
         ' The RFC key is read from the license section of the registry, where it is stored
         ' encrypted, and is then decoded with TipoNacTlac.
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaRFC = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
+        RFCCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
         ' Trim removes surrounding spaces from the decoded RFC. Encrypting and decrypting both
         ' trim, so they feed the same key to UtilCodEqTELRARA.
-        INNominRFC = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaRFC))
+        ElRFC = Trim(DesencriptaTELRARA(TipoNacTlac, RFCCifrado))
 
         ' DesencriptaPorRFC reads the same AreaDelRFC value, so a cell encrypted here is tied to
         ' the RFC stored in that registry entry.
-        EncriptaPorRFC = UtilerCodEq.EncriptaCtsTELRARA(INNominRFC, Dato)
+        EncriptaPorRFC = UtilerCodEq.EncriptaCtsTELRARA(ElRFC, Dato)
 
     End Function
 
@@ -216,16 +216,16 @@ Partial Public Module LasUtilerias
     Public Function DesencriptaPorRFC(<ExcelArgument(Description:="Es el dato ENCRIPTADO y contenido en la Celda de origen, que va a ser desencriptado en BASE al RFC del Suscriptor, el resultado puede ser desvinculado del Origen que incluso puede eliminarse")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominRFC As String
-        Dim DesencriptaRFC As String
+        Dim ElRFC As String
+        Dim RFCCifrado As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaRFC = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
+        RFCCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
         ' Must mirror EncriptaPorRFC step for step: same path, same area, same mode and the same
         ' Trim.
-        INNominRFC = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaRFC))
+        ElRFC = Trim(DesencriptaTELRARA(TipoNacTlac, RFCCifrado))
 
-        DesencriptaPorRFC = UtilerCodEq.DesencriptaCtsTELRARA(INNominRFC, Dato)
+        DesencriptaPorRFC = UtilerCodEq.DesencriptaCtsTELRARA(ElRFC, Dato)
 
     End Function
 
@@ -235,16 +235,16 @@ Partial Public Module LasUtilerias
     Public Function EncriptaPorIDdelEQUIPO(<ExcelArgument(Description:="Es el dato contenido en la Celda de origen, que va a ser encriptado en BASE al CODIGO DEL EQUIPO del Suscriptor, el resultado puede ser desvinculado del Origen que incluso puede eliminarse")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominEqu As String
-        Dim DesencriptaEqu As String
+        Dim ElEquipo As String
+        Dim EquipoCifrado As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaEqu = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
+        EquipoCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
         ' Same steps as the RFC path, but the key is the equipment code stored in the registry
         ' under AreaDeEquipo.
-        INNominEqu = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaEqu))
+        ElEquipo = Trim(DesencriptaTELRARA(TipoNacTlac, EquipoCifrado))
 
-        EncriptaPorIDdelEQUIPO = UtilerCodEq.EncriptaCtsTELRARA(INNominEqu, Dato)
+        EncriptaPorIDdelEQUIPO = UtilerCodEq.EncriptaCtsTELRARA(ElEquipo, Dato)
 
     End Function
 
@@ -254,16 +254,16 @@ Partial Public Module LasUtilerias
     Public Function DesencriptaPorIDdelQUIPO(<ExcelArgument(Description:="Es el dato ENCRIPTADO y contenido en la Celda de origen, que va a ser desencriptado en BASE al CODIGO DEL EQUIPO del Suscriptor, el resultado puede ser desvinculado del Origen que incluso puede eliminarse")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominEqu As String
-        Dim DesencriptaEqu As String
+        Dim ElEquipo As String
+        Dim EquipoCifrado As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaEqu = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
+        EquipoCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
         ' Must mirror EncriptaPorIDdelEQUIPO step for step so both sides derive the same equipment
         ' key.
-        INNominEqu = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaEqu))
+        ElEquipo = Trim(DesencriptaTELRARA(TipoNacTlac, EquipoCifrado))
 
-        DesencriptaPorIDdelQUIPO = UtilerCodEq.DesencriptaCtsTELRARA(INNominEqu, Dato)
+        DesencriptaPorIDdelQUIPO = UtilerCodEq.DesencriptaCtsTELRARA(ElEquipo, Dato)
 
     End Function
 
@@ -273,20 +273,20 @@ Partial Public Module LasUtilerias
     Public Function EncriptadoTOTAL(<ExcelArgument(Description:="Es el dato contenido en la Celda de origen, que va a ser encriptado en BASE AL RFC Y AL CODIGO DEL EQUIPO del Suscriptor, el resultado puede ser desvinculado del Origen que incluso puede eliminarse")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominRFC As String
-        Dim DesencriptaRFC As String
-        Dim INNominEqu As String
-        Dim DesencriptaEqu As String
+        Dim ElRFC As String
+        Dim RFCCifrado As String
+        Dim ElEquipo As String
+        Dim EquipoCifrado As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaRFC = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
-        INNominRFC = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaRFC))
-        DesencriptaEqu = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
-        INNominEqu = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaEqu))
+        RFCCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
+        ElRFC = Trim(DesencriptaTELRARA(TipoNacTlac, RFCCifrado))
+        EquipoCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
+        ElEquipo = Trim(DesencriptaTELRARA(TipoNacTlac, EquipoCifrado))
 
         ' The RFC goes in the first key slot and the equipment code in the second.
         ' DesencriptadoTOTAL passes them in the same order, so change both together.
-        EncriptadoTOTAL = UtilerCodEq.EncriptarEnTELRARA(INNominRFC, INNominEqu, Dato)
+        EncriptadoTOTAL = UtilerCodEq.EncriptarEnTELRARA(ElRFC, ElEquipo, Dato)
 
     End Function
 
@@ -296,19 +296,19 @@ Partial Public Module LasUtilerias
     Public Function DesencriptadoTOTAL(<ExcelArgument(Description:="Es el dato ENCRIPTADO y contenido en la Celda de origen, que va a ser desencriptado en BASE AL RFC Y AL CODIGO DEL EQUIPO del Suscriptor, el resultado puede ser desvinculado del Origen que incluso puede eliminarse")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominRFC As String
-        Dim DesencriptaRFC As String
-        Dim INNominEqu As String
-        Dim DesencriptaEqu As String
+        Dim ElRFC As String
+        Dim RFCCifrado As String
+        Dim ElEquipo As String
+        Dim EquipoCifrado As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaRFC = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
-        INNominRFC = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaRFC))
-        DesencriptaEqu = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
-        INNominEqu = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaEqu))
+        RFCCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
+        ElRFC = Trim(DesencriptaTELRARA(TipoNacTlac, RFCCifrado))
+        EquipoCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
+        ElEquipo = Trim(DesencriptaTELRARA(TipoNacTlac, EquipoCifrado))
 
         ' The key order matches EncriptadoTOTAL: RFC first, equipment code second.
-        DesencriptadoTOTAL = UtilerCodEq.DesencriptarEnTELRARA(INNominRFC, INNominEqu, Dato)
+        DesencriptadoTOTAL = UtilerCodEq.DesencriptarEnTELRARA(ElRFC, ElEquipo, Dato)
 
     End Function
 
@@ -318,16 +318,16 @@ Partial Public Module LasUtilerias
     Public Function EncriptadoPERSONAL(<ExcelArgument(Description:="Ingrese la PALABRA DESEADA o el dato contenido en una Celda con REFERENCIA ABSOLUTA de origen, que va a servir como LLAVE para el ENCRIPTADO DEL DATO.")> ByVal PalabraPersonal As String, <ExcelArgument(Description:="Es el dato contenido en la Celda de origen, que VA A SER ENCRIPTADO en BASE a la Palabra Personal y al RFC del Suscriptor, el resultado puede ser desvinculado y/o eliminado")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominRFC As String
-        Dim DesencriptaRFC As String
+        Dim ElRFC As String
+        Dim RFCCifrado As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaRFC = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
-        INNominRFC = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaRFC))
+        RFCCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
+        ElRFC = Trim(DesencriptaTELRARA(TipoNacTlac, RFCCifrado))
 
         ' Here the personal word takes the first key slot and the RFC the second, matching
         ' DesencriptadoPERSONAL. The word must be given exactly as it was when encrypting.
-        EncriptadoPERSONAL = UtilerCodEq.EncriptarEnTELRARA(PalabraPersonal, INNominRFC, Dato)
+        EncriptadoPERSONAL = UtilerCodEq.EncriptarEnTELRARA(PalabraPersonal, ElRFC, Dato)
 
     End Function
 
@@ -337,15 +337,15 @@ Partial Public Module LasUtilerias
     Public Function DesencriptadoPERSONAL(<ExcelArgument(Description:="Ingrese la PALABRA ORIGINAL con la que FUE ENCRIPTADO EL DATO o bien SELECIONE el dato ORIGINAL contenido en una Celda con REFERENCIA ABSOLUTA y ÚNICA LLAVE para DESENCRIPTAR el DATO.")> ByVal PalabraPersonal As String, <ExcelArgument(Description:="Es el dato ENCRIPTADO y contenido en la Celda de origen, que va a ser desencriptado en en BASE a la Palabra Personal y al RFC del Suscriptor, el resultado puede ser desvinculado e incluso puede eliminarse")> ByVal Dato As String) As String
 
         Dim UtilerCodEq As New UtilerCodEqTELRARA.UtilCodEqTELRARA
-        Dim INNominRFC As String
-        Dim DesencriptaRFC As String
+        Dim ElRFC As String
+        Dim RFCCifrado As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
-        DesencriptaRFC = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
-        INNominRFC = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaRFC))
+        RFCCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
+        ElRFC = Trim(DesencriptaTELRARA(TipoNacTlac, RFCCifrado))
 
         ' Same key order as EncriptadoPERSONAL: personal word first, then the trimmed RFC.
-        DesencriptadoPERSONAL = UtilerCodEq.DesencriptarEnTELRARA(PalabraPersonal, INNominRFC, Dato)
+        DesencriptadoPERSONAL = UtilerCodEq.DesencriptarEnTELRARA(PalabraPersonal, ElRFC, Dato)
 
     End Function
 
@@ -354,21 +354,21 @@ Partial Public Module LasUtilerias
               HelpTopic:="https://ayuda.hojas-contables.example/consultar-la-serie-del-equipo-de-computo.html")> _
     Public Function DameSerieDeEquipo(<ExcelArgument(Description:="No INGRESE NI SEÑALE ninguna Celda como Respuesta, este parámetro es de uso interno en AS-FisCalc XL")> ByVal AVISO As String) As String
 
-        Dim MiEncriptado As String
-        Dim DesencriptaRFC As String, DesencriptaEqu As String
-        Dim INNominRFC As String
+        Dim ElEquipo As String
+        Dim RFCCifrado As String, EquipoCifrado As String
+        Dim ElRFC As String
 
         LaRutaEscribeRegistro = CarpetaBaseLic & SeccionDeLicInstal
 
-        DesencriptaRFC = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
-        INNominRFC = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaRFC))
+        RFCCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDelRFC)
+        ElRFC = Trim(DesencriptaTELRARA(TipoNacTlac, RFCCifrado))
 
-        DesencriptaEqu = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
+        EquipoCifrado = DameRegedTELRARA(LaRutaEscribeRegistro, AreaDeEquipo)
         ' The decoded equipment code is what appears after "LICENCIA:" in the output.
-        MiEncriptado = Trim(DesencriptaTELRARA(TipoNacTlac, DesencriptaEqu))
+        ElEquipo = Trim(DesencriptaTELRARA(TipoNacTlac, EquipoCifrado))
 
         ' Both decoded registry values are returned as plain text. AVISO is not read.
-        DameSerieDeEquipo = "LICENCIA: " & MiEncriptado & ", DEL RFC: " & INNominRFC
+        DameSerieDeEquipo = "LICENCIA: " & ElEquipo & ", DEL RFC: " & ElRFC
 
     End Function
 
