@@ -78,7 +78,7 @@ Public Module SerXMLparaCFDI
         ' The path starts as "/" so that it is absolute. If the root is empty or "0", the query
         ' stays "/" and selects the document node rather than an element. The document node has no
         ' attribute list, so a root must always be given.
-        Dim GLosalSeccion As String = Separador
+        Dim RutaDelNodo As String = Separador
 
         ' A level given as "0" is treated the same as an empty string.
         If IDdelElementoRaiz = "0" Then IDdelElementoRaiz = ""
@@ -92,22 +92,22 @@ Public Module SerXMLparaCFDI
         ' level may itself contain "/", so "cfdi:Complemento/nomina12:Nomina" in one argument
         ' reaches deeper than four levels.
         If IDdelElementoRaiz <> "" And IDdeLaSeccion1 <> "" And IDdeLaSeccion2 <> "" And IDdeLaSeccion3 <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz & Separador &
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz & Separador &
                 IDdeLaSeccion1 & Separador & IDdeLaSeccion2 & Separador & IDdeLaSeccion3
         ElseIf IDdelElementoRaiz <> "" And IDdeLaSeccion1 <> "" And IDdeLaSeccion2 <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz & Separador &
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz & Separador &
                 IDdeLaSeccion1 & Separador & IDdeLaSeccion2
         ElseIf IDdelElementoRaiz <> "" And IDdeLaSeccion1 <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz & Separador & IDdeLaSeccion1
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz & Separador & IDdeLaSeccion1
         ElseIf IDdelElementoRaiz <> "" Then
-            GLosalSeccion = GLosalSeccion & IDdelElementoRaiz
+            RutaDelNodo = RutaDelNodo & IDdelElementoRaiz
         End If
 
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
         'Colocamos en Modo lista la captura de datos
-        ListaDeNodos = DocumentoXML.selectNodes(GLosalSeccion)
+        ListaDeNodos = DocumentoXML.selectNodes(RutaDelNodo)
 
         For Each Nodo In ListaDeNodos
             DatoMostrado = Nodo.attributes.getNamedItem(Dato).text
@@ -212,12 +212,12 @@ Public Module SerXMLparaCFDI
         ' Seccion is appended as given, with its prefix and any further "/" steps. For example,
         ' "nomina12:Nomina" gives "/cfdi:Comprobante/cfdi:Complemento/nomina12:Nomina".
         Dim DatoMostrado As String 'Para generar la ruta y extraer el dato
-        Dim GLosalSeccion As String = "/cfdi:Comprobante/cfdi:Complemento/" & Seccion
+        Dim RutaDelNodo As String = "/cfdi:Comprobante/cfdi:Complemento/" & Seccion
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
         'Colocamos en Modo lista la captura de datos
-        ListaDeNodos = DocumentoXML.selectNodes(GLosalSeccion)
+        ListaDeNodos = DocumentoXML.selectNodes(RutaDelNodo)
 
         For Each Nodo In ListaDeNodos
             DatoMostrado = Nodo.attributes.getNamedItem(Dato).text
@@ -309,12 +309,12 @@ Public Module SerXMLparaCFDI
         Dim DatoMostrado As String 'Para generar la ruta y extraer el dato
         ' Seccion is appended under cfdi:Emisor as given. For example, "cfdi:DomicilioFiscal"
         ' gives "/cfdi:Comprobante/cfdi:Emisor/cfdi:DomicilioFiscal".
-        Dim GLosalSeccion As String = "/cfdi:Comprobante/cfdi:Emisor/" & Seccion
+        Dim RutaDelNodo As String = "/cfdi:Comprobante/cfdi:Emisor/" & Seccion
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
         'Colocamos en Modo lista la captura de datos
-        ListaDeNodos = DocumentoXML.selectNodes(GLosalSeccion)
+        ListaDeNodos = DocumentoXML.selectNodes(RutaDelNodo)
 
         For Each Nodo In ListaDeNodos
             DatoMostrado = Nodo.attributes.getNamedItem(Dato).text
@@ -331,8 +331,6 @@ Public Module SerXMLparaCFDI
     ''' Counts matching elements anywhere in the receipt and returns the last index, not the count.
     ''' </summary>
     Private Function XmlCFDiContarLosIndices(Carpeta As String, Archivo As String, CampoIndexado As String) As String
-        Dim ConceptosEncontrados As String
-
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
 
@@ -344,8 +342,7 @@ Public Module SerXMLparaCFDI
         ' 4, one gives 0, and none gives -1. Callers pass indices from 0 up to and including this
         ' value to XmlValorDelConcepto. The Integer becomes a String here, so the cell receives
         ' text.
-        ConceptosEncontrados = ListaDeNodos.length - 1
-        Return ConceptosEncontrados
+        Return ListaDeNodos.length - 1
     End Function
 
 #End Region
@@ -415,8 +412,6 @@ Public Module SerXMLparaCFDI
     ''' example, five attributes give "5".
     ''' </summary>
     Private Function XmlCFDiContarLosConceptos(Carpeta As String, Archivo As String, ConceptoIndexado As String) As String
-        Dim ConceptosEncontrados As String
-
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
         ' The index is fixed at 0, so only the first item is measured.
@@ -428,8 +423,7 @@ Public Module SerXMLparaCFDI
         ' all items carry the same attributes, and an optional attribute missing from the first
         ' item is not counted. If no element has this tag name, item(0) gives Nothing and reading
         ' its attributes throws, so the cell shows an error rather than 0.
-        ConceptosEncontrados = ListaDeNodos.item(ElIndice).attributes.length
-        Return ConceptosEncontrados
+        Return ListaDeNodos.item(ElIndice).attributes.length
 
     End Function
 
@@ -438,7 +432,7 @@ Public Module SerXMLparaCFDI
     ''' </summary>
     Private Function XmlCFDiValorDeUnConcepto(Carpeta As String, Archivo As String,
                                               ConceptoIndexado As String, ElIndice As Integer, ElConcepto As String) As String
-        Dim elPlato As String
+        Dim DatoMostrado As String
         'Cargamos el Comprobante
         ComprobanteXML(Carpeta, Archivo)
         ListaDeNodos = DocumentoXML.getElementsByTagName(ConceptoIndexado)
@@ -446,9 +440,9 @@ Public Module SerXMLparaCFDI
         ' one parent. With two sections of three items each, index 3 is the first item of the
         ' second section. An index below 0 or past the last one gives Nothing from item, and so
         ' does an attribute the chosen item lacks; either way this line throws.
-        elPlato = ListaDeNodos.item(ElIndice).attributes.getNamedItem(ElConcepto).text
+        DatoMostrado = ListaDeNodos.item(ElIndice).attributes.getNamedItem(ElConcepto).text
 
-        Return elPlato
+        Return DatoMostrado
     End Function
 #End Region
 
