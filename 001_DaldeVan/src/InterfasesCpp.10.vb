@@ -1,7 +1,5 @@
 #Region "Librerías usadas"
 Imports DaldeVan.LasUtilerias
-Imports DaldeVan.Devs
-Imports DaldeVan.UtilMon
 Imports ExcelDna.Integration
 #End Region
 

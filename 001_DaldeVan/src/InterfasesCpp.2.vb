@@ -3,13 +3,6 @@
 
 Imports ExcelDna.Integration
 
-Imports DaldeVan.UtilerCodEqTELRARA.ModuloDivisas04
-Imports DaldeVan.UtilerCodEqTELRARA.ModuloConversionesNum01
-
-
-Imports ModForms
-
-Imports DaldeVan.EQASFNominas01
 #End Region
 #End Region
 

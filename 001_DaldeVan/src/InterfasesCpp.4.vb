@@ -1,7 +1,5 @@
 Imports ExcelDna.Integration
 Imports UtilerCodEqTELRARA
-Imports UtilMonedEx
-Imports UtilOtrosEx
 Partial Public Module InterfasesCpp
 
 #Region "Patrales Cotizando al SEGURO SOCIAL"

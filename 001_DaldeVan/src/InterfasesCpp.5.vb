@@ -1,8 +1,4 @@
 Imports ExcelDna.Integration
-Imports UtilerCodEqTELRARA.BasesAportDCod
-Imports UtilerCodEqTELRARA.AmbGeografDCod
-Imports UtilerCodEqTELRARA.DerechHabitDCod
-
 
 Partial Public Module InterfasesCpp
 

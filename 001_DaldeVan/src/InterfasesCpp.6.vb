@@ -1,11 +1,5 @@
 Imports ExcelDna.Integration
 
-Imports UtilerCodEqTELRARA.CalculosAsimil.ClassImpuestosEq
-Imports UtilerCodEqTELRARA.Utilerias
-Imports UtilerCodEqTELRARA.CalculosAsimil.ClassTarifasEq
-
-
-Imports Contenedor = UtilerCodEqTELRARA.Utilerias
 Imports REQ_TELRARA = UtilerCodEqTELRARA
 
 Partial Public Module InterfasesCpp

@@ -4,9 +4,6 @@ Option Explicit On
 Imports ExcelDna.Integration
 Imports System.Security.Cryptography
 Imports System.Net.NetworkInformation
-Imports UtilerCodEqTELRARA.UtileriasCEQ
-Imports UtilTelraraGlbs
-Imports UtilOtrosEx.UtilsOtros
 
 Partial Public Module InterfasesCpp
 

@@ -5,8 +5,6 @@ Imports Microsoft.Office.Interop
 Imports ExcelDna.Integration
 Imports UtilerCodEqTELRARA
 Imports System.Math
-Imports UtilOtrosEx
-Imports UtilMonedEx
 
 Partial Public Module InterfasesCpp
 

@@ -1,12 +1,6 @@
-Imports System
 Imports System.Runtime.InteropServices
 Imports System.Math
 Imports ExcelDna.Integration
-
-Imports UtilerCodEqTELRARA.MathFin
-Imports UtilerCodEqTELRARA.SBCprod
-Imports UtilerCodEqTELRARA.NomiPayProd
-Imports UtilerCodEqTELRARA.FinanOprods
 
 Partial Public Module InterfasesCpp
 

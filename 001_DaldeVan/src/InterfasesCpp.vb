@@ -1,6 +1,4 @@
 Imports System.Runtime.InteropServices
-Imports UtilerCodEqTELRARA.BuscaCodigoEqv
-Imports UtilMonedEx.UtilMoneda
 
 Partial Public Module InterfasesCpp
 #Region "Direcciones de las DLLs a usar"
