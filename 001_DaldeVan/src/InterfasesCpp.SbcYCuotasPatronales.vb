@@ -243,16 +243,15 @@ Public Module InterfasesCpp
 
 
         Dim Anio, Mes, Dia, ZonaCta As Integer
-        Dim ImssPatNominal, InfonPatNorminal As Double
 
         Dim ImssObreroNom, InfonObreroNom, TotalObreroNom As Double
         Dim ImssPatronNom, InfonPatronNom, TotalPatronNom As Double
 
-        Dim SalarioDiarioCot, SalarioObrero, SalarioMinimoStd, SalarioMinimoFin As Double
+        Dim SalarioDiarioCot, SalarioMinimoFin As Double
 
         ' Keeps the daily wage as entered. The autocorrector below overwrites SalarioDiario, and
         ' the minimum-wage test at the branch still has to see the original value.
-        Dim SalBasCotizObr As Double = SalarioDiario
+        Dim SalDiarCtr As Double = SalarioDiario
         Anio = Year(FechaDeseada)
         Mes = Month(FechaDeseada)
         Dia = VB.Day(FechaDeseada)
@@ -272,12 +271,10 @@ Public Module InterfasesCpp
             ' Only these exact spellings are recognised. Any other Localidad, including another
             ' casing or extra spaces, leaves SalarioMinimoFin at 0, and then the minimum-wage
             ' floors below do nothing.
-            SalarioMinimoStd = SalarioMinimoMexico(Anio, Mes, Dia, ZonaCta, 1)
-            SalarioMinimoFin = SalarioMinimoStd
+            SalarioMinimoFin = SalarioMinimoMexico(Anio, Mes, Dia, ZonaCta, 1)
 
         ElseIf Localidad = "Frontera Norte" Or Localidad = "FRONTERA NORTE" Then
-            SalarioMinimoStd = SalarioMinimoFrontera(Anio, Mes, Dia, ZonaCta, 1)
-            SalarioMinimoFin = SalarioMinimoStd
+            SalarioMinimoFin = SalarioMinimoFrontera(Anio, Mes, Dia, ZonaCta, 1)
         End If
 
 
@@ -306,7 +303,7 @@ Public Module InterfasesCpp
 
 
         ' Utiliza el SBC Para pagos por TODO el Periodo
-        If SalBasCotizObr = SalarioMinimoFin Or SalarioDiarioCot = SalarioMinimoFin Or SalarioMinimoFin = SalBasCotiz Then 'Zona A de salario Mínimo, aunque NO lo reciba el trabajador
+        If SalDiarCtr = SalarioMinimoFin Or SalarioDiarioCot = SalarioMinimoFin Or SalarioMinimoFin = SalBasCotiz Then 'Zona A de salario Mínimo, aunque NO lo reciba el trabajador
 
             ' IMSS and INFONAVIT have different day counts here, so each due is computed on its
             ' own with its own count.
