@@ -32,8 +32,8 @@ Partial Public Module InterfasesCpp
         Dim Ano As Integer = DateAndTime.Year(FechaDeseada)
         Dim Mes As Integer = DateAndTime.Month(FechaDeseada)
         Dim Dia As Integer = DateAndTime.Day(FechaDeseada)
-        Dim CuotIms, CuotiNfo As Double
-        Dim SMG, rep As Double
+        Dim CuotaObrera, CuotaPatronal As Double
+        Dim SMG As Double
 
         ' Only the exact single letters A, B or C in either case are matched. Any other text,
         ' including an empty cell or a letter with spaces, leaves ZZonaSMG at 0, and that 0 is
@@ -51,17 +51,16 @@ Partial Public Module InterfasesCpp
             If Localidad = "Frontera Norte" Or Localidad = "FRONTERA NORTE" Then SMG = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
         End If
 
-        ' rep holds the minimum wage for the whole calculation. It is both the floor applied to
-        ' the two wages and the reference passed to the quota routines.
-        rep = SMG
+        ' SMG, the minimum wage, is both the floor applied to the two wages and the reference
+        ' passed to the quota routines.
 
         '  Si SalBasCotiz es menor al SMG del Periodo calculado, lavar Valor del SBC, tomando como válido el SMG...
 
-        If SalarioDiario < rep Then SalarioDiario = rep
+        If SalarioDiario < SMG Then SalarioDiario = SMG
         ' Both wages are raised to the minimum, so a worker paid below it contributes as if paid
         ' exactly the minimum. For example, with SMG 100 and SBC 80, the quotas are computed on
         ' 100.
-        If SalBasCotiz < rep Then SalBasCotiz = rep
+        If SalBasCotiz < SMG Then SalBasCotiz = SMG
 
         ' The rounded value is used only for the branch test and is not passed on. Math.Round with
         ' a digit count rounds a midpoint to the even cent.
@@ -71,13 +70,13 @@ Partial Public Module InterfasesCpp
         ' unrounded minimum and the unrounded SBC, so a difference of a fraction of a cent sends
         ' the call to the other branch. When the daily wage equals the minimum or the SBC, the
         ' worker share is added to the employer share.
-        If SalDiRe = rep Or SalDiRe = SalBasCotiz Then
-            CuotIms = CuotaImssObr(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, rep) '        Cuota Obrera  (Calculada y deducida)
-            CuotiNfo = CuotasImssPat(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, PrimaDeRiesgoDeTrab, rep)  '        Cuota Patronal si aportó o debió aportar
-            Return CuotIms + CuotiNfo
+        If SalDiRe = SMG Or SalDiRe = SalBasCotiz Then
+            CuotaObrera = CuotaImssObr(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, SMG) '        Cuota Obrera  (Calculada y deducida)
+            CuotaPatronal = CuotasImssPat(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, PrimaDeRiesgoDeTrab, SMG)  '        Cuota Patronal si aportó o debió aportar
+            Return CuotaObrera + CuotaPatronal
         Else
             ' In every other case only the employer share is returned.
-            Return CuotasImssPat(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, PrimaDeRiesgoDeTrab, rep)
+            Return CuotasImssPat(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, PrimaDeRiesgoDeTrab, SMG)
         End If
 
     End Function
@@ -194,8 +193,7 @@ Partial Public Module InterfasesCpp
         Dim Ano As Integer = DateAndTime.Year(FechaDeseada)
         Dim Mes As Integer = DateAndTime.Month(FechaDeseada)
         Dim Dia As Integer = DateAndTime.Day(FechaDeseada)
-        Dim CuotIms As Double
-        Dim SMG, rep As Double
+        Dim SMG As Double
 
         If ZonaDeSMG = "A" Or ZonaDeSMG = "a" Then ZZonaSMG = 1
         If ZonaDeSMG = "B" Or ZonaDeSMG = "b" Then ZZonaSMG = 2
@@ -207,26 +205,23 @@ Partial Public Module InterfasesCpp
             If Localidad = "Frontera Norte" Or Localidad = "FRONTERA NORTE" Then SMG = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
         End If
 
-        rep = SMG
-
         ' Both wages are floored at the minimum, as in the employer function, before the branch
         ' test.
-        If SalarioDiario < rep Then SalarioDiario = rep
-        If SalBasCotiz < rep Then SalBasCotiz = rep
+        If SalarioDiario < SMG Then SalarioDiario = SMG
+        If SalBasCotiz < SMG Then SalBasCotiz = SMG
 
         Dim SalDiRe As Double = Math.Round(SalarioDiario, 2)
 
         ' A rounded daily wage equal to the minimum returns 0. A rounded daily wage equal to the
         ' floored SBC also returns 0, so a worker share is computed only when the daily wage
         ' differs from both. This is the same test that adds the worker share in CuotasImsPat.
-        If SalDiRe = rep Or SalDiRe = SalBasCotiz Then
+        If SalDiRe = SMG Or SalDiRe = SalBasCotiz Then
             '  Si SDI = a SMG Matamos calculos
             Return 0#
         Else
             ' The SBC passed here has already been raised to the minimum, while the daily wage
             ' itself is not passed.
-            CuotIms = CuotaImssObr(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, rep) '        Cuota Obrera  (Calculada y deducida)
-            Return CuotIms
+            Return CuotaImssObr(Ano, Mes, Dia, DiasDelPeriodo, SalBasCotiz, SMG) '        Cuota Obrera  (Calculada y deducida)
         End If
 
     End Function
