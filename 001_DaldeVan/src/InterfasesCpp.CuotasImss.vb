@@ -116,19 +116,16 @@ Partial Public Module InterfasesCpp
         ' and the zero test below only holds for an entered wage of 0 or an SBC of 0.
         Dim SMGBase As Double
         Dim ZZonaSMG As Integer
-        Dim SMG As Double
 
         If ZonaDeSMG = "A" Or ZonaDeSMG = "a" Then ZZonaSMG = 1
         If ZonaDeSMG = "B" Or ZonaDeSMG = "b" Then ZZonaSMG = 2
         If ZonaDeSMG = "C" Or ZonaDeSMG = "c" Then ZZonaSMG = 3
 
         If Localidad = "Resto del País" Or Localidad = "Resto del Pais" Or Localidad = "RESTO DEL PAÍS" Or Localidad = "RESTO DEL PAIS" Then
-            SMG = SalarioMinimoMexico(Ano, Mes, Dia, ZZonaSMG, 1)
-            SMGBase = SMG
+            SMGBase = SalarioMinimoMexico(Ano, Mes, Dia, ZZonaSMG, 1)
         Else
             If Localidad = "Frontera Norte" Or Localidad = "FRONTERA NORTE" Then
-                SMG = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
-                SMGBase = SMG
+                SMGBase = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
             End If
         End If
 
@@ -301,19 +298,16 @@ Partial Public Module InterfasesCpp
         Dim Infon As Double
         ' SMGBase stays 0 for an unrecognised Localidad, and then the floors below do nothing.
         Dim SMGBase As Double
-        Dim SMG As Double
 
         If ZonaDeSMG = "A" Or ZonaDeSMG = "a" Then ZZonaSMG = 1
         If ZonaDeSMG = "B" Or ZonaDeSMG = "b" Then ZZonaSMG = 2
         If ZonaDeSMG = "C" Or ZonaDeSMG = "c" Then ZZonaSMG = 3
 
         If Localidad = "Resto del País" Or Localidad = "Resto del Pais" Or Localidad = "RESTO DEL PAÍS" Or Localidad = "RESTO DEL PAIS" Then
-            SMG = SalarioMinimoMexico(Ano, Mes, Dia, ZZonaSMG, 1)
-            SMGBase = SMG
+            SMGBase = SalarioMinimoMexico(Ano, Mes, Dia, ZZonaSMG, 1)
         Else
             If Localidad = "Frontera Norte" Or Localidad = "FRONTERA NORTE" Then
-                SMG = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
-                SMGBase = SMG
+                SMGBase = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
             End If
         End If
 
@@ -369,18 +363,15 @@ Partial Public Module InterfasesCpp
         ' below.
         Dim SalDiarCtr As Double = SalarioDiario
         Dim SMGBase As Double
-        Dim SMG As Double
 
         If ZonaDeSMG = "A" Or ZonaDeSMG = "a" Then ZZonaSMG = 1
         If ZonaDeSMG = "B" Or ZonaDeSMG = "b" Then ZZonaSMG = 2
         If ZonaDeSMG = "C" Or ZonaDeSMG = "c" Then ZZonaSMG = 3
 
         If Localidad = "Resto del País" Or Localidad = "Resto del Pais" Or Localidad = "RESTO DEL PAÍS" Or Localidad = "RESTO DEL PAIS" Then
-            SMG = SalarioMinimoMexico(Ano, Mes, Dia, ZZonaSMG, 1)
-            SMGBase = SMG
+            SMGBase = SalarioMinimoMexico(Ano, Mes, Dia, ZZonaSMG, 1)
         ElseIf Localidad = "Frontera Norte" Or Localidad = "FRONTERA NORTE" Then
-            SMG = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
-            SMGBase = SMG
+            SMGBase = SalarioMinimoFrontera(Ano, Mes, Dia, ZZonaSMG, 1)
         End If
 
         ' Si el SDI es mayor  al SBC Se lava el dato por el SDI
