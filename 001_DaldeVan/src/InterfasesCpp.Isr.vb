@@ -106,24 +106,22 @@ Partial Public Module InterfasesCpp
                        <ExcelArgument(Description:="Ingrese el Número de días (1 - 365) en los que se obtuvo el Ingreso ó señale la Celda que contiene el dato, con el puntero de Mouse")> DiasDeCalculo As Integer) As Double
 
 
-        ' Despite its name, IsrEjercAnterior holds the average daily income (PercGrav /
-        ' DiasDeCalculo), not a tax. IsrEnPeriodo holds the tax for one such day.
-        Dim IsrEjercAnterior As Double
-        Dim IsrEnPeriodo As Double
+        Dim IngresoDiario As Double
+        Dim IsrDelDia As Double
         Dim IsrAjustado As Double
 
 
         'Calcula el Ingreso diario a sobre el Total del Ingreso Gravable de los días de Calculo para ISR de Días
-        IsrEjercAnterior = PercGrav / DiasDeCalculo
+        IngresoDiario = PercGrav / DiasDeCalculo
 
         'Calcula el Impuesto a retener considerando el ingreso promedio diario
-        IsrEnPeriodo = IsrDiar(Ejercicio, IsrEjercAnterior)
+        IsrDelDia = IsrDiar(Ejercicio, IngresoDiario)
 
         ' Multiplying by the same day count undoes the averaging, so the result is in the same
         ' units as PercGrav. Example: 3,500 over 7 days averages 500 a day, and the result is the
         ' daily tax on 500 times 7. A day count of 0 makes the division above produce
         ' floating-point infinity, or NaN when PercGrav is also 0, rather than an exception.
-        IsrAjustado = IsrEnPeriodo * DiasDeCalculo
+        IsrAjustado = IsrDelDia * DiasDeCalculo
 
         Return IsrAjustado
 
