@@ -46,11 +46,11 @@ Partial Public Module InterfasesCpp
         ' difference. The month is passed along with the year because the subsidy rule can change
         ' within one year. Two dates in the same year can therefore give different results.
         Dim Ejerc As Integer = Year(FechaDeCalculo)
-        Dim Perio As Integer = Month(FechaDeCalculo)
+        Dim Mes As Integer = Month(FechaDeCalculo)
         ' PercGrav reaches SpeDiar exactly as entered, without the one-cent shift the Tarifa
         ' lookups apply. An amount sitting on a boundary is therefore handled differently here
         ' than in TarifaSubsParaEmp. There is no days argument; the result is for a single day.
-        SpeDiario = SpeDiar(Ejerc, Perio, PercGrav)
+        SpeDiario = SpeDiar(Ejerc, Mes, PercGrav)
     End Function
 
 #End Region
@@ -67,8 +67,8 @@ Partial Public Module InterfasesCpp
         ' and the 1 to 7 range in its description is not checked here. Any value, including 0 or a
         ' fraction, is handed to SpeSemana.
         Dim Ejerc As Integer = Year(FechaDeCalculo)
-        Dim Perio As Integer = Month(FechaDeCalculo)
-        SpeSemanal = SpeSemana(Ejerc, Perio, PercGrav, DiasDeCalculo)
+        Dim Mes As Integer = Month(FechaDeCalculo)
+        SpeSemanal = SpeSemana(Ejerc, Mes, PercGrav, DiasDeCalculo)
     End Function
 
 #End Region
@@ -86,8 +86,8 @@ Partial Public Module InterfasesCpp
         ' The 1 to 10 day range in the description is not enforced here; DiasDeCalculo goes to
         ' SpeDecena as entered.
         Dim Ejerc As Integer = Year(FechaDeCalculo)
-        Dim Perio As Integer = Month(FechaDeCalculo)
-        SpeDecenal = SpeDecena(Ejerc, Perio, PercGrav, DiasDeCalculo)
+        Dim Mes As Integer = Month(FechaDeCalculo)
+        SpeDecenal = SpeDecena(Ejerc, Mes, PercGrav, DiasDeCalculo)
     End Function
 
 #End Region
@@ -120,8 +120,8 @@ Partial Public Module InterfasesCpp
         Dim Ejerc As Integer = Year(FechaDeCalculo)
         ' DiasDeCalculo is a Double so that fractional period lengths such as 15.2083 can be
         ' entered. The range is not checked here.
-        Dim Perio As Integer = Month(FechaDeCalculo)
-        SpeQuincenal = SpeQuincena(Ejerc, Perio, PercGrav, DiasDeCalculo)
+        Dim Mes As Integer = Month(FechaDeCalculo)
+        SpeQuincenal = SpeQuincena(Ejerc, Mes, PercGrav, DiasDeCalculo)
     End Function
 
 #End Region
@@ -135,10 +135,9 @@ Partial Public Module InterfasesCpp
                                <ExcelArgument(Description:="Ingrese el Número de días (1 – 30.4) en los que se obtuvo el Ingreso gravable ó señale la Celda que contiene el dato, con el puntero de Mouse")> ByVal DiasDeCalculo As Double
                                ) As Double
         Dim Ejerc As Integer = Year(FechaDeCalculo)
-        ' Like the weekly version, this passes the month of the payment date, not a pay-period
-        ' number. The days value, up to 30.4 per the description, is forwarded as given.
-        Dim Perio As Integer = Month(FechaDeCalculo)
-        SpeMensual = SpeMens(Ejerc, Perio, PercGrav, DiasDeCalculo)
+        ' The days value, up to 30.4 per the description, is forwarded as given.
+        Dim Mes As Integer = Month(FechaDeCalculo)
+        SpeMensual = SpeMens(Ejerc, Mes, PercGrav, DiasDeCalculo)
     End Function
 
 #End Region
@@ -157,8 +156,8 @@ Partial Public Module InterfasesCpp
         Dim Ejerc As Integer = Year(FechaDeCalculo)
         ' The day limits in the description depend on which part of the year the date falls in.
         ' This function checks none of them and forwards DiasDeCalculo unchanged to SpeEjercAn.
-        Dim Perio As Integer = Month(FechaDeCalculo)
-        SpeAnual = SpeEjercAn(Ejerc, Perio, PercGrav, DiasDeCalculo)
+        Dim Mes As Integer = Month(FechaDeCalculo)
+        SpeAnual = SpeEjercAn(Ejerc, Mes, PercGrav, DiasDeCalculo)
     End Function
 
 #End Region
