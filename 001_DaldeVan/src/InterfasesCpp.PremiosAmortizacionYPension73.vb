@@ -117,19 +117,16 @@ Partial Public Module InterfasesCpp
      <ExcelArgument(Description:="Ingrese el número de PERIODOS Nominales dentro del Bimestre a calcular o señale la Celda que lo contiene, con el puntero de Mouse")> ByVal PeriodosEnBim As Integer,
      <ExcelArgument(Description:="Ingrese el número de RESPUESTA esperada al terminar el cálculo: 0.- UMI 1.-Amortización Diaria, 2.-Monto del Bimestre, 3.-Retención SIN Seguro, 4.-Retención con Seguro, 5.-Retención y Seguro promedio en Periodos")> ByVal RespuestaEsp As Integer
     ) As Double
-        Dim Fecha As Integer
-        ' Date is a value type, so FechaDeAct is a separate copy and the parameter itself is left
-        ' as received.
-        Dim FechaDeAct As Date = FechaDeseada
-        Fecha = Year(FechaDeAct)
-        Dim Mes As Integer = Month(FechaDeAct)
+        Dim Ano As Integer
+        Ano = Year(FechaDeseada)
+        Dim Mes As Integer = Month(FechaDeseada)
         ' AmortInfonFactorDesc takes the date as three Integer parts, not as a Date, hence the
         ' split into year, month and day.
-        Dim Dia As Integer = Microsoft.VisualBasic.DateAndTime.Day(FechaDeAct)
+        Dim Dia As Integer = Microsoft.VisualBasic.DateAndTime.Day(FechaDeseada)
         ' The worker's parameter order differs from the worksheet order. The day counts and
         ' RespuestaEsp come first, then SegVivienda, and FactorDeDesc last. SegVivienda and
         ' FactorDeDesc are both Double, so swapping them still compiles and gives wrong amounts.
-        AmortizInfonavitPorFactorDeDesc = AmortInfonFactorDesc(Fecha, Mes, Dia, DiasBimestre, DiasQueCotizo, PeriodosEnBim, RespuestaEsp, SegVivienda, FactorDeDesc)
+        AmortizInfonavitPorFactorDeDesc = AmortInfonFactorDesc(Ano, Mes, Dia, DiasBimestre, DiasQueCotizo, PeriodosEnBim, RespuestaEsp, SegVivienda, FactorDeDesc)
     End Function
 
     ''' <summary>
@@ -150,13 +147,12 @@ Partial Public Module InterfasesCpp
      <ExcelArgument(Description:="Ingrese el importe del Salario Diario Promedio (últimas 250 Semanas) Ley del 1973 o bien, señale la Celda que contiene el dato, con el puntero de Mouse")> ByVal SalDiarPromed As Double,
      <ExcelArgument(Description:="1.-Cuantía Básica, 2.-Importe de Incrementos, 3.-Cuantía De la Pensión, 4.-La Pensión por Edad, 5.-Importe de Asignaciones, 6.-Total de Pensión, 7.-La Pensión Mensual, 8.-Pensión Garantizada, 9.-Pensión Min. Anual")> ByVal RespuestaEsp As Integer
     ) As Double
-        Dim FechaInicioSBCS As Date = FechaDeBaja
-        Dim Ano As Integer = Year(FechaInicioSBCS)
+        Dim Ano As Integer = Year(FechaDeBaja)
         ' Only the year of FechaDeSolicitud is used. For example, 03/02/2024 and 20/11/2024 both
         ' pass 2024, so any request date within the same year gives the same result.
         Dim AnoPaso As Integer = Year(FechaDeSolicitud)
         ' Month and day come from the leave date only.
-        Dim Mes As Integer = Month(FechaInicioSBCS), Dia As Integer = Microsoft.VisualBasic.DateAndTime.Day(FechaInicioSBCS)
+        Dim Mes As Integer = Month(FechaDeBaja), Dia As Integer = Microsoft.VisualBasic.DateAndTime.Day(FechaDeBaja)
         ' RespuestaEsp is passed before SalDiarPromed, unlike the worksheet order. Esposa,
         ' HijosMenores, Padres and EdadJubilac are all Integer, so a positional mix-up among them
         ' compiles without warning.
@@ -200,11 +196,9 @@ Partial Public Module InterfasesCpp
      <ExcelArgument(Description:="Ingrese el número de RESPUESTA esperada al terminar el cálculo: 1.-lndice de Origen, 2.-lndice de Destino, 3.-Factor del Periodo, 4.-Porcentaje  del Periodo, 5.-Importe Actualizado")> ByVal RespuestaEsp As Integer
     ) As Double
 
-        Dim FechaOriActu As Date = FechaDeOrigen
-        Dim FechaDesActu As Date = FechaDeDestino
         Dim AnoPasoOri As Integer, AnoPasoDes As Integer, MesPaso As Integer,
          MesPasoDes As Integer
-        AnoPasoOri = Year(FechaOriActu)
+        AnoPasoOri = Year(FechaDeOrigen)
         ' Years outside 2010 to 2025 are clamped to the nearest bound before the lookup. A date in
         ' 2008 is read as 2010 and one in 2030 as 2025. The month is kept, so 15/03/2030 is
         ' treated as March 2025. Covering years after 2025 needs this bound raised on both this
@@ -212,12 +206,12 @@ Partial Public Module InterfasesCpp
         If AnoPasoOri < 2010 Then AnoPasoOri = 2010 Else If AnoPasoOri > 2025 Then AnoPasoOri = 2025
         ' The day of the month is never passed on; only year and month reach ActualizaInflacAnual,
         ' so any two dates in the same month give the same result.
-        MesPaso = Month(FechaOriActu)
-        AnoPasoDes = Year(FechaDesActu)
+        MesPaso = Month(FechaDeOrigen)
+        AnoPasoDes = Year(FechaDeDestino)
         ' Origin and destination are clamped independently. Nothing here compares them, so a
         ' destination earlier than the origin is passed through as given.
         If AnoPasoDes < 2010 Then AnoPasoDes = 2010 Else If AnoPasoDes > 2025 Then AnoPasoDes = 2025
-        MesPasoDes = Month(FechaDesActu)
+        MesPasoDes = Month(FechaDeDestino)
         ActualizacionInflacionaria = ActualizaInflacAnual(AnoPasoOri, MesPaso, AnoPasoDes, MesPasoDes, RespuestaEsp, Importe)
     End Function
 
@@ -235,13 +229,11 @@ Partial Public Module InterfasesCpp
      <ExcelArgument(Description:="Ingrese el número de RESPUESTA esperada: 1.-Índice (Diciembre) del Año de Origen, 2.-Índice (Diciembre) del Año de Destino, 3.-Factor del Periodo, 4.-Porcentaje del Periodo, 5.-Importe Actualizado")> ByVal RespuestaEsp As Integer
     ) As Double
 
-        Dim FechaOriActu As Date = FechaDeOrigen
-        Dim FechaDesActu As Date = FechaDeDestino
         Dim AnoPasoOri As Integer, AnoPasoDes As Integer
         ' Unlike ActualizacionInflacionaria, years are passed unclamped and months and days are
         ' dropped, so every date within one year gives the same result.
-        AnoPasoOri = Year(FechaOriActu)
-        AnoPasoDes = Year(FechaDesActu)
+        AnoPasoOri = Year(FechaDeOrigen)
+        AnoPasoDes = Year(FechaDeDestino)
         ActualizInflacPension73 = ActualizaPens73Anual(AnoPasoOri, AnoPasoDes, RespuestaEsp, Importe)
     End Function
 #End Region
