@@ -24,7 +24,6 @@ Partial Public Module InterfasesCpp
      <ExcelArgument(Description:="Un Número en razón del FACTOR que corresponde a la PROPORCION de los días de Cálculo deseada: 4.- Si solo tiene CUATRO DÍAS de Descanso (48 Horas Semanales) u 8.- Si tiene OCHO DÍAS de Descanso (40 Horas Semanales) dentro del Periodo MENSUAL")> ByVal DiasDeDescanso As Integer,
      <ExcelArgument(Description:="Un Número en razón de la respuesta deseada para el Cálculo: 1.- Para el Factor por Días LABORADOS, 2.- Para el Factor por Días NO LABORADOS (Ausencias)")> ByVal Respuesta As Integer
     ) As Double
-        If CStr(QuieroAjusteDecenal) = "" Then QuieroAjusteDecenal = 0
         FactorPorDiasLaboradosMensual = FactorDiasLabMens(DiasDelPeriodo, QuieroAjusteDecenal, DiasLaborados, DiasDeDescanso, Respuesta)
     End Function
 #End Region
