@@ -386,29 +386,29 @@ Partial Public Module InterfasesCpp
     & "que opcionalmente se otorgan como Aguinaldo, solo considere; que el cálculo SIEMPRE va a sustituir este valor, SOLO si es superior a los Días de la prestación de Ley")> _
     ByVal DiasDeAguinOpcion As Double) As Double
 
-        Dim mdbEjer As Integer
-        Dim mFechaTope As Date
-        Dim mSalMinGenZon As Double
+        Dim Ejercicio As Integer
+        Dim FechaTope As Date
+        Dim SalMinGenZon As Double
 
         ' The calendar year of FechaDeseada selects the exercise passed to Aguinald.
-        mdbEjer = Year(FechaDeseada)
+        Ejercicio = Year(FechaDeseada)
         ' Dates up to this cutoff take the zone minimum wage, and later dates take the UMA.
-        mFechaTope = #1/31/2015#
+        FechaTope = #1/31/2015#
 
         ' The cutoff is midnight, so a date on that day that carries a time of day compares as
         ' later and goes to the UMA branch.
-        If FechaDeseada <= mFechaTope Then
-            mSalMinGenZon = SalarioMinimoPais(FechaDeseada, ZonaDelSalarioMinimo, 1)
+        If FechaDeseada <= FechaTope Then
+            SalMinGenZon = SalarioMinimoPais(FechaDeseada, ZonaDelSalarioMinimo, 1)
 
         Else
             ' In this branch ZonaDelSalarioMinimo is ignored. Only the date selects the value.
-            mSalMinGenZon = UMA(FechaDeseada, 1)
+            SalMinGenZon = UMA(FechaDeseada, 1)
 
         End If
 
-        ' mSalMinGenZon holds either the zone minimum wage or the UMA, depending on the branch
+        ' SalMinGenZon holds either the zone minimum wage or the UMA, depending on the branch
         ' taken above. Aguinald receives whichever one applied.
-        Return Aguinald(mdbEjer, Respuesta, DiasLabTotales, SalarioDiario, DiasDeAguinOpcion, mSalMinGenZon)
+        Return Aguinald(Ejercicio, Respuesta, DiasLabTotales, SalarioDiario, DiasDeAguinOpcion, SalMinGenZon)
 
     End Function
 #End Region
