@@ -91,14 +91,12 @@ Partial Public Module InterfasesCpp
         If RespuestaEsperada = 1 Then '"01: Importe Cuota Patronal CEAV"
             ' The amount depends on the period days and also on the zone minimum wage, which is
             ' passed to the helper alongside the SBC.
-            Dim CuoCEAV As Double = CuotaDCesyVejPat(AñoCalcular, MesCalcular, SalBasCotiz, DiasDelPeriodo, SalMinGeneralZona)
-            Return CuoCEAV 'Devuelve el Importe de la Cuota Patronal CEAV
+            Return CuotaDCesyVejPat(AñoCalcular, MesCalcular, SalBasCotiz, DiasDelPeriodo, SalMinGeneralZona) 'Devuelve el Importe de la Cuota Patronal CEAV
 
         ElseIf RespuestaEsperada = 2 Then '"02: Devuelve UNICAMENTE la Cuota Patronal CEAV"
             ' This branch does not use DiasDelPeriodo. The rate lookup takes only the date, the
             ' SBC and the zone minimum wage, so the number of days cannot change the rate.
-            Dim RespCuotCEAV As Double = BuscaCuotaCEAV(AñoCalcular, MesCalcular, SalBasCotiz, SalMinGeneralZona)
-            Return RespCuotCEAV 'Devuelve UNICAMENTE la Cuota Patronal CEAV
+            Return BuscaCuotaCEAV(AñoCalcular, MesCalcular, SalBasCotiz, SalMinGeneralZona) 'Devuelve UNICAMENTE la Cuota Patronal CEAV
 
         End If
 
@@ -123,9 +121,7 @@ Partial Public Module InterfasesCpp
         Dim AñoCalcular As Integer = Year(FechaDeseada)
         Dim MesCalcular As Integer = Month(FechaDeseada)
 
-        Dim CuotaPat As Double = BuscaCuotaCEAV(AñoCalcular, MesCalcular, SalBasCotiz, SalMinGeneralZona)
-
-        Return CuotaPat 'Devuelve UNICAMENTE la Cuota del Patrón que aplique a CEAV
+        Return BuscaCuotaCEAV(AñoCalcular, MesCalcular, SalBasCotiz, SalMinGeneralZona) 'Devuelve UNICAMENTE la Cuota del Patrón que aplique a CEAV
 
     End Function
 
@@ -142,9 +138,7 @@ Partial Public Module InterfasesCpp
         Dim MesCalcular As Integer = Month(FechaDeseada)
         ' CualCuota goes to the helper unchecked. Whatever happens with a code outside the listed
         ' ones is decided in BuscaOtrasCuotasImssInfon.
-        Dim CuotaRespuesta As Double = BuscaOtrasCuotasImssInfon(AñoCalcular, MesCalcular, CualCuota)
-
-        Return CuotaRespuesta 'Devuelve UNICAMENTE la Cuota del Patrón que aplique
+        Return BuscaOtrasCuotasImssInfon(AñoCalcular, MesCalcular, CualCuota) 'Devuelve UNICAMENTE la Cuota del Patrón que aplique
 
     End Function
 
@@ -246,9 +240,7 @@ Partial Public Module InterfasesCpp
         ' Several consecutive Double parameters are passed by position. If two of them are
         ' swapped, the call still compiles and returns wrong figures, so the order must match
         ' IsrPerMensMasPrevSoc exactly.
-        Dim RespImpPerMens As Double = IsrPerMensMasPrevSoc(AñoCalcular, MesCalcular, DiaCalcular, Resultado, NumInt_AreaGeogHistorica, DiasLaborPer, SalarioDiario, PrevSocTotalPer, OtrosIngGrav)
-
-        Return RespImpPerMens
+        Return IsrPerMensMasPrevSoc(AñoCalcular, MesCalcular, DiaCalcular, Resultado, NumInt_AreaGeogHistorica, DiasLaborPer, SalarioDiario, PrevSocTotalPer, OtrosIngGrav)
     End Function
 
     ''' <summary>
@@ -290,9 +282,7 @@ Partial Public Module InterfasesCpp
         ' Thirteen positional arguments, most of them Double, are passed in a row. The order must
         ' match IsrAjusMensMasPrevSoc, because the compiler cannot catch two swapped amounts such
         ' as PrevSocAcum and PrevSocGravAcum.
-        Dim RespImpAjusMensual As Double = IsrAjusMensMasPrevSoc(AñoCalcular, MesCalcular, DiaCalcular, Resultado, NumInt_AreaGeogHistorica, DiasLaborAcum, IngGravAcum, PrevSocAcum, PrevSocGravAcum, DiasLaborPer, SalarioDiario, PrevSocTotalPer, OtrosIngGravPer)
-
-        Return RespImpAjusMensual
+        Return IsrAjusMensMasPrevSoc(AñoCalcular, MesCalcular, DiaCalcular, Resultado, NumInt_AreaGeogHistorica, DiasLaborAcum, IngGravAcum, PrevSocAcum, PrevSocGravAcum, DiasLaborPer, SalarioDiario, PrevSocTotalPer, OtrosIngGravPer)
 
     End Function
 
