@@ -110,7 +110,6 @@ Partial Public Module InterfasesCpp
                                       <ExcelArgument(Description:="Ingrese la Zona Geográfica HISTORICA (en acuerdo con la Fecha deseada) del Salario Mínimo aplicable al Trabajador, solo considere valores Alfabeticos como: ""A"", ""B"" ó ""C"" (sin las Comillas)")> ZonaHistSalarioMinimo As String,
                                         <ExcelArgument(Description:="Ingrese la Respuesta esperada, en UN valor numérico: 0.- NumDeZonaActual, 1.- El SMGZ, 2.- 9 SMGZ, 3.- 15 SMGZ, 4.- 30 SMGZ, 5.- 90 SMGZ, 6.- 1 DSMGEA, 7.- 7 DSMGEA y 8.- Último Porc. Inflac. ANUAL")> Respuesta As Integer) As Double
 
-        Dim laFecha As Date
         Dim elAño As Integer
         Dim elMes As Integer
         Dim elDia As Integer
@@ -121,10 +120,9 @@ Partial Public Module InterfasesCpp
         Call ValidaUsuario()
 
         '    Toma la Fecha deseada
-        laFecha = FechaDeseada
-        elAño = DateAndTime.Year(laFecha)
-        elMes = DateAndTime.Month(laFecha)
-        elDia = DateAndTime.Day(laFecha)
+        elAño = DateAndTime.Year(FechaDeseada)
+        elMes = DateAndTime.Month(FechaDeseada)
+        elDia = DateAndTime.Day(FechaDeseada)
         '-----------------------------------------------
 
         '    Busca la Zona X del Area Geografica para su Calculo.
