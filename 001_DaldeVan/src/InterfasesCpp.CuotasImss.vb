@@ -295,7 +295,6 @@ Partial Public Module InterfasesCpp
         Dim Ano As Integer = DateAndTime.Year(FechaDeseada)
         Dim Mes As Integer = DateAndTime.Month(FechaDeseada)
         Dim Dia As Integer = DateAndTime.Day(FechaDeseada)
-        Dim Infon As Double
         ' SMGBase stays 0 for an unrecognised Localidad, and then the floors below do nothing.
         Dim SMGBase As Double
 
@@ -329,8 +328,7 @@ Partial Public Module InterfasesCpp
         Else
             ' The date chooses the minimum above but is not passed to this routine. Only the days,
             ' the floored SBC and the minimum reach it.
-            Infon = CuotaInfonObr(DiasDelPeriodo, SalBasCotiz, SMGBase)
-            Return Infon
+            Return CuotaInfonObr(DiasDelPeriodo, SalBasCotiz, SMGBase)
         End If
 
     End Function

@@ -108,7 +108,6 @@ Partial Public Module InterfasesCpp
 
         Dim IngresoDiario As Double
         Dim IsrDelDia As Double
-        Dim IsrAjustado As Double
 
 
         'Calcula el Ingreso diario a sobre el Total del Ingreso Gravable de los días de Calculo para ISR de Días
@@ -121,9 +120,7 @@ Partial Public Module InterfasesCpp
         ' units as PercGrav. Example: 3,500 over 7 days averages 500 a day, and the result is the
         ' daily tax on 500 times 7. A day count of 0 makes the division above produce
         ' floating-point infinity, or NaN when PercGrav is also 0, rather than an exception.
-        IsrAjustado = IsrDelDia * DiasDeCalculo
-
-        Return IsrAjustado
+        Return IsrDelDia * DiasDeCalculo
 
     End Function
 
