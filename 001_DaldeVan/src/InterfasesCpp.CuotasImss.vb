@@ -1,5 +1,4 @@
 Imports ExcelDna.Integration
-Imports UtilerCodEqTELRARA
 Partial Public Module InterfasesCpp
 
 #Region "Patrales Cotizando al SEGURO SOCIAL"

@@ -1,7 +1,5 @@
 Imports ExcelDna.Integration
 
-Imports REQ_TELRARA = UtilerCodEqTELRARA
-
 Partial Public Module InterfasesCpp
 
 

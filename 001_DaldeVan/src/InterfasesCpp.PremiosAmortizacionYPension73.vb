@@ -1,5 +1,4 @@
 #Region "Librerías usadas"
-Imports DaldeVan.LasUtilerias
 Imports ExcelDna.Integration
 #End Region
 

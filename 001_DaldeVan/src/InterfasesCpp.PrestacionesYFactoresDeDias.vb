@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-Imports System.Math
 Imports ExcelDna.Integration
 
 Partial Public Module InterfasesCpp

@@ -2,8 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports ExcelDna.Integration
-Imports System.Security.Cryptography
-Imports System.Net.NetworkInformation
 
 Partial Public Module InterfasesCpp
 

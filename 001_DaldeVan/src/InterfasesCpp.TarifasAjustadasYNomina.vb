@@ -1,10 +1,7 @@
 Option Explicit On
 Option Strict On
 
-Imports Microsoft.Office.Interop
 Imports ExcelDna.Integration
-Imports UtilerCodEqTELRARA
-Imports System.Math
 
 Partial Public Module InterfasesCpp
 

@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 Partial Public Module InterfasesCpp
 #Region "Direcciones de las DLLs a usar"
     ''' <summary>

@@ -1,11 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Runtime.CompilerServices
 Imports ExcelDna.Integration
-Imports Microsoft.Win32
-Imports UtilerCodEqTELRARA
-Imports System.Security.Cryptography
 
 Partial Public Module LasUtilerias
 
